@@ -1,0 +1,85 @@
+#Region "imports"
+
+Imports System
+Imports System.Windows.Forms
+Imports System.Drawing
+
+#End Region
+
+Partial Public Class frmJalvoLin
+    Inherits System.Windows.Forms.Form
+
+#Region "Definitions"
+
+    Dim moTrad As DRABETRO.Data.Traductor
+
+#End Region
+
+#Region "Script d'init du Form"
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Only this constructor loads translations, background and link targets; the parameterless one
+    ''' leaves them unset.
+    ''' </summary>
+    Public Sub New(ByVal bCredit As Boolean)
+        Me.New()
+        Call Me.Trad()
+
+    End Sub
+#End Region
+
+#Region "Traduction"
+    Private Sub Trad()
+        moTrad = New DRABETRO.Data.Traductor(Toto.goPar.Param("AppPath"), "Lang_JalvoLin.xml", Me, True)
+        ToolTip1.UseFading = True
+        Me.ToolTip1.SetToolTip(lnkOriginal, moTrad.Trad("REGISTER"))
+        Me.ToolTip1.SetToolTip(lnkSunrise, moTrad.Trad("REGISTER"))
+        Me.ToolTip1.SetToolTip(lnkNations, moTrad.Trad("REGISTER"))
+
+        Me.BackgroundImage = Image.FromFile(System.IO.Path.Combine(Toto.goPar.Param("AppPath"), "Ress\JalvoLin.jpg"))
+        ' A missing edition disables its link, so its empty Tag never reaches lnkHOF.
+        If Toto.goGames("TMO") Is Nothing Then
+            lnkOriginal.Enabled = False
+        Else
+            ' Passes True only when Lang is exactly "Français".
+            lnkOriginal.Tag = CType(Toto.goGames("TMO"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+        End If
+        If Toto.goGames("TMS") Is Nothing Then
+            lnkSunrise.Enabled = False
+        Else
+            lnkSunrise.Tag = CType(Toto.goGames("TMS"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+        End If
+        If Toto.goGames("TMN") Is Nothing Then
+            lnkNations.Enabled = False
+        Else
+            lnkNations.Tag = CType(Toto.goGames("TMN"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+        End If
+
+    End Sub
+#End Region
+
+#Region "My Functions"
+
+    Private Sub SplashScreen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
+        Me.Close()
+    End Sub
+
+    Private Sub lnkHOF(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkOriginal.LinkClicked, lnkNations.LinkClicked, lnkSunrise.LinkClicked
+        Dim ly As Exception
+        Try
+            ' The Tag holds the edition's site address; "#HOF" jumps to its hall-of-fame section.
+            ' Any launch failure shows the translated error instead of crashing.
+            Process.Start(CType(sender, System.Windows.Forms.LinkLabel).Tag & "#HOF")
+        Catch ly
+            MsgBox(moTrad.Trad("ERR_NOWEB"), MsgBoxStyle.Critical)
+        End Try
+
+    End Sub
+
+#End Region
+
+End Class
