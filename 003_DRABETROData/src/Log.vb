@@ -73,6 +73,10 @@ Public Class Log
         Dim ts As New TimeSpan(Date.Now.Ticks - mdtStart.Ticks)
         LogLine(miCount, " > Failure : " + ex.Message + " (" + ts.TotalSeconds.ToString("0.000") + "s)")
     End Sub
+    Public Sub Failure(ByRef ex As Exception, ByVal sInfo As String, ByVal ParamArray Pars() As String)
+        Info(sInfo, Pars)
+        Failure(ex)
+    End Sub
     Public Sub Cancelled(ByVal sCause As String)
         Dim ts As New TimeSpan(Date.Now.Ticks - mdtStart.Ticks)
         LogLine(miCount, " > Action cancelled : " + sCause + " (" + ts.TotalSeconds.ToString("0.000") + "s)")

@@ -146,7 +146,7 @@ Namespace Types
         Private mbLoc As Boolean
         Private mbUserFolder As Boolean
 
-        Public Sub New(ByVal sType As String, ByVal sOut As String, ByVal sZip As String, ByVal bLoc As Boolean, ByVal bUserFolder As Boolean)
+        Public Sub New(ByVal sType As String, ByVal sOut As String, ByVal sZip As String, ByVal bLoc As Boolean, Optional ByVal bUserFolder As Boolean = False)
             msType = sType
             msOutPath = sOut
             msZipPath = sZip

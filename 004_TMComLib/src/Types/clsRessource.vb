@@ -163,7 +163,7 @@ Public Class clsRessource
                     Case TypeRess.ZIP
                         Try
                             ' Suppresion du prefixe GUID + _
-                            msAnalysePath = HttpUtility.UrlDecode(msAnalysePath.Split("_", 2)(1))
+                            msAnalysePath = HttpUtility.UrlDecode(msAnalysePath.Split(New Char() {"_"c}, 2)(1))
                             AnalysePath(msAnalysePath)
                             If bDeep Then
                                 AnalyseFile(msFullPath)
