@@ -474,8 +474,6 @@ Public Class clsRessource
 
     Private Sub AnalyseFile(ByVal sFile As String)
 
-        sFile = sFile.ToLower
-
         ' Content checks run only for types the path analysis already proposed; a file whose name
         ' matched no rule is never opened here.
         If IsType("MAP") Then
@@ -503,7 +501,7 @@ Public Class clsRessource
 
         End If
 
-        If sFile Like "*.zip" Then
+        If sFile.ToLower Like "*.zip" Then
             Dim oZip As New ZipFile(sFile)
 
 
