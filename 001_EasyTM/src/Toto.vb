@@ -9,7 +9,7 @@ Imports System.Xml
 ''' Shared startup state (goPar, goTrad, goListImg) and the init steps that fill it, so every form
 ''' reads the same settings.
 ''' </summary>
-Module Toto
+Public Module Toto
 
 #Region "Initialisations"
     Public Const csFormatDate As String = "yyyy-MM-dd"
@@ -156,7 +156,7 @@ Module Toto
         Try
             oXmlDb.InitWrite(Path.Combine(goPar.Param("AppPath"), "Interface\Skin_" & goPar.Param("Skin") & "\Skin_Main.xml"))
             For Each oNode In oXmlDb.ReadOne("", "IMG_TREE").ChildNodes
-                goListImg.Add(oNode.Name, Path.Combine(goPar.Param("AppPath"), "Interface\Skin_" & goPar.Param("Skin") & "\" & oNode.InnerText))
+                goListImg.Add(oNode.Name, Path.Combine(goPar.Param("AppPath"), "Interface\Skin_" & goPar.Param("Skin") & "\" & oNode.InnerText).Replace("\"c, Path.DirectorySeparatorChar))
             Next
             oXmlDb.CloseWrite()
             oLog.Success()
@@ -186,6 +186,65 @@ Module Toto
         Else
             oLog.Cancelled("No Proxy set in options")
         End If
+    End Sub
+    ''' <summary>
+    ''' Fills goGames with the four editions and their TMUP types (frmMenu.InitGames, TMUPClient).
+    ''' </summary>
+    Public Sub InitGames()
+        Dim oLog As New Log("Initialization", "InitGames")
+        Dim oGame As TMGame
+
+        goGames = New Hashtable
+
+        'TMUnited
+        oLog.Info("Searching for TM United")
+        ' The constructor takes the configured install path. Present then reflects whether the
+        ' game was found there.
+        oGame = New TMUnited(goPar.Param("TMUPath"))
+        goGames.Add(oGame.NameCode, oGame)
+        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
+        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
+        ' TMU and TMN also drop SUBOBJECT. TMS and TMO keep it.
+        oGame.TypeRemove("LAYER")
+        oGame.TypeRemove("STENCIL")
+        oGame.TypeRemove("STICKER")
+        oGame.TypeRemove("SUBOBJECT")
+
+        'TMNation
+
+        oLog.Info("Searching for TM Nations")
+        oGame = New TMNations(goPar.Param("TMNPath"))
+        goGames.Add(oGame.NameCode, oGame)
+        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
+        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
+        oGame.TypeRemove("LAYER")
+        oGame.TypeRemove("STENCIL")
+        oGame.TypeRemove("STICKER")
+        oGame.TypeRemove("SUBOBJECT")
+
+        'TMSunrise
+        oLog.Info("Searching for TM Sunrise")
+        oGame = New TMSunrise(goPar.Param("TMSPath"))
+        goGames.Add(oGame.NameCode, oGame)
+        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
+        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
+        oGame.TypeRemove("LAYER")
+        oGame.TypeRemove("STENCIL")
+        oGame.TypeRemove("STICKER")
+
+        'TMOriginal
+        oLog.Info("Searching for TM Original")
+        oGame = New TMOriginal(goPar.Param("TMOPath"))
+        goGames.Add(oGame.NameCode, oGame)
+        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
+        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
+        oGame.TypeRemove("LAYER")
+        oGame.TypeRemove("STENCIL")
+        oGame.TypeRemove("STICKER")
+
+        TMComLib.TMUP.Tools.UnitedSupport = (goPar.Param("CompLegUnited") = "1")
+
+        oLog.Success()
     End Sub
     ''' <summary>
     ''' Returns 0 when up to date, 1 when a new version was downloaded, and 2 on any exception. This

@@ -10,7 +10,7 @@ Public Class clsAppli
     Private msFilePath As String
 
 #Region "Property"
-    Public Sub New(ByVal Name As String, ByVal Root As String, ByVal KeyPath As String, ByVal KeyValue As String, ByVal ExeName As String, ByVal Params As String)
+    Public Sub New(ByVal Name As String, ByVal Root As String, ByVal KeyPath As String, ByVal KeyValue As String, ByVal ExeName As String, Optional ByVal Params As String = "")
         msName = Name
         msKeyPath = KeyPath
         msKeyValue = KeyValue
@@ -18,7 +18,7 @@ Public Class clsAppli
         msParam = Params
         msRoot = Root
     End Sub
-    Public Sub New(ByVal Name As String, ByVal ExePath As String, ByVal Params As String)
+    Public Sub New(ByVal Name As String, ByVal ExePath As String, Optional ByVal Params As String = "")
         msName = Name
         msRoot = ""
         msKeyPath = ""

@@ -133,3 +133,9 @@ Public Class clsMCItem
         End Get
     End Property
 End Class
+Public Enum eModeLocation
+    Locateur = 0
+    Disque = 1
+    URLSimple = 2
+    VaPasFaireLeCon = 3
+End Enum

@@ -34,13 +34,13 @@ Partial Public Class frmJalvoLin
 
 #Region "Traduction"
     Private Sub Trad()
-        moTrad = New DRABETRO.Data.Traductor(Toto.goPar.Param("AppPath"), "Lang_JalvoLin.xml", Me, True)
+        Toto.InitTrad(moTrad, Me, "Lang_JalvoLin.xml")
         ToolTip1.UseFading = True
         Me.ToolTip1.SetToolTip(lnkOriginal, moTrad.Trad("REGISTER"))
         Me.ToolTip1.SetToolTip(lnkSunrise, moTrad.Trad("REGISTER"))
         Me.ToolTip1.SetToolTip(lnkNations, moTrad.Trad("REGISTER"))
 
-        Me.BackgroundImage = Image.FromFile(System.IO.Path.Combine(Toto.goPar.Param("AppPath"), "Ress\JalvoLin.jpg"))
+        Me.BackgroundImage = Image.FromFile(System.IO.Path.Combine(Toto.goPar.Param("AppPath"), "Ress\JalvoLin.jpg").Replace("\"c, System.IO.Path.DirectorySeparatorChar))
         ' A missing edition disables its link, so its empty Tag never reaches lnkHOF.
         If Toto.goGames("TMO") Is Nothing Then
             lnkOriginal.Enabled = False

@@ -127,7 +127,7 @@ Public Class frmManiaCode
     Dim oDep As clsDep
 
     For Each oDep In oMap.Deps
-      If oDep.Presence(CType(goGames.Item("TMU"), TMGame)) <> DepPresence.Complete Then
+      If oDep.Presence(CType(goGames.Item("TMU"), TMGame)) = DepPresence.ciNoPresent Then
         MsgBox(oDep.sFile)
       End If
     Next

@@ -35,7 +35,7 @@ Public Class frmMapFilter
         cboItem.Items.Add(New clsGenItem("{DAY}", moTrad.Trad("CBO_DAY")))
         cboItem.Items.Add(New clsGenItem("{MONTH}", moTrad.Trad("CBO_MONTH")))
 
-        txtSub.Text = Toto.goPar.get_Param("MapFilter")
+        txtSub.Text = Toto.goPar.Param("MapFilter")
 
         ' Fills both paths for the initially selected game. Any error, such as no game being
         ' selected, leaves the boxes unchanged.
@@ -48,7 +48,7 @@ Public Class frmMapFilter
         Dim sPath As String
 
         Try
-            sPath = Path.Combine("Tracks\Challenges", Toto.goPar.get_Param("FolderMap"))
+            sPath = Path.Combine("Tracks\Challenges", Toto.goPar.Param("FolderMap"))
             txtSource.Text = Path.Combine(ctrlGame.Selected.PathUser, sPath)
             txtDest.Text = Path.Combine(ctrlGame.Selected.PathUser, "Tracks\Challenges")
 
@@ -109,7 +109,7 @@ Public Class frmMapFilter
         PSortFolder(txtSource.Text, Path.Combine(txtDest.Text, txtSub.Text), chkRecurs.Checked, chkMove.Checked)
 
         ' The pattern is saved even when some files failed.
-        Toto.goPar.set_Param("MapFilter", txtSub.Text)
+        Toto.goPar.Param("MapFilter") = txtSub.Text
         Toto.goPar.SaveParams()
 
         Me.Cursor = Cursors.Default
@@ -219,9 +219,9 @@ Public Class frmMapFilter
         If sFile.ToLower Like "*.bik" Then sType = "MAP_VID"
 
         oDb = New XmlDb("log", "ress")
-        oDb.InitWrite(Path.Combine(Toto.goPar.get_Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
+        oDb.InitWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
 
-        For Each oNode In oDb.ReadAll
+        For Each oNode In oDb.ReadAll("")
             ' Only the first entry with the old path is rewritten. It keeps its id and other
             ' fields and gets the new file path.
             If oNode.SelectSingleNode("file").InnerText = sFile Then
@@ -238,7 +238,7 @@ Public Class frmMapFilter
 
         Next
 
-        oDb.SaveWrite(Path.Combine(Toto.goPar.get_Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
+        oDb.SaveWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
         oDb.CloseWrite()
 
     End Sub

@@ -280,22 +280,9 @@ Public Class frmMenu
         Dim oGame As TMGame
         Dim bActive As Boolean
 
-        goGames = New Hashtable
+        Toto.InitGames()
 
-        'TMUnited
-        oLog.Info("Searching for TM United")
-        ' The constructor takes the configured install path. Present then reflects whether the
-        ' game was found there.
-        oGame = New TMUnited(goPar.Param("TMUPath"))
-        goGames.Add(oGame.NameCode, oGame)
-        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
-        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
-        ' TMU and TMN also drop SUBOBJECT. TMS and TMO keep it.
-        oGame.TypeRemove("LAYER")
-        oGame.TypeRemove("STENCIL")
-        oGame.TypeRemove("STICKER")
-        oGame.TypeRemove("SUBOBJECT")
-
+        oGame = goGames("TMU")
         'Test compatibility Legacy United
         oDte = New Date(2006, 11, 17)
         iDay = oDte.DayOfYear - Today.DayOfYear
@@ -304,46 +291,17 @@ Public Class frmMenu
         mnuTMUGame.Text = oGame.NameLong
         oLog.Info("Game " & IIf(oGame.Present, "", "not") & " present")
 
-        'TMNation
-
-        oLog.Info("Searching for TM Nations")
-        oGame = New TMNations(goPar.Param("TMNPath"))
-        goGames.Add(oGame.NameCode, oGame)
-        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
-        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
-        oGame.TypeRemove("LAYER")
-        oGame.TypeRemove("STENCIL")
-        oGame.TypeRemove("STICKER")
-        oGame.TypeRemove("SUBOBJECT")
-
+        oGame = goGames("TMN")
         mnuTMNGame.Enabled = oGame.Present
         mnuTMNGame.Text = oGame.NameLong
         oLog.Info("Game " & IIf(oGame.Present, "", "not") & " present")
 
-        'TMSunrise
-        oLog.Info("Searching for TM Sunrise")
-        oGame = New TMSunrise(goPar.Param("TMSPath"))
-        goGames.Add(oGame.NameCode, oGame)
-        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
-        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
-        oGame.TypeRemove("LAYER")
-        oGame.TypeRemove("STENCIL")
-        oGame.TypeRemove("STICKER")
-
+        oGame = goGames("TMS")
         mnuTMSGame.Enabled = oGame.Present
         mnuTMSGame.Text = oGame.NameLong
         oLog.Info("Game " & IIf(oGame.Present, "", "not") & " present")
 
-        'TMOriginal
-        oLog.Info("Searching for TM Original")
-        oGame = New TMOriginal(goPar.Param("TMOPath"))
-        goGames.Add(oGame.NameCode, oGame)
-        oGame.TypeAdd(New FileType("TMUP_LIST", "", "", False))
-        oGame.TypeAdd(New FileType("TMUP_PACK", "", "", False))
-        oGame.TypeRemove("LAYER")
-        oGame.TypeRemove("STENCIL")
-        oGame.TypeRemove("STICKER")
-
+        oGame = goGames("TMO")
         mnuTMOGame.Enabled = oGame.Present
         mnuTMOGame.Text = oGame.NameLong
         oLog.Info("Game {0}present", IIf(oGame.Present, "", "not "))
@@ -375,8 +333,6 @@ Public Class frmMenu
         mnuComPuzzle.Enabled = CType(goGames.Item("TMS"), TMGame).Present
         mnuComShoot.Enabled = CType(goGames.Item("TMN"), TMGame).Present
         mnuComMC.Enabled = CType(goGames.Item("TMU"), TMGame).Present
-
-        TMComLib.TMUP.Tools.UnitedSupport = (goPar.Param("CompLegUnited") = "1")
 
         oLog.Success()
 

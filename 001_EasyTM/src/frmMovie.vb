@@ -19,6 +19,9 @@ Partial Public Class frmMovie
         Call Trad()
         Call InitForm()
     End Sub
+    Private Sub Trad()
+        Toto.InitTrad(moTrad, Me, "Lang_Movie.xml")
+    End Sub
     Private Sub InitForm()
         Panel1.BackgroundImage = Image.FromFile(goListImg.Item("BAN_MOVIE"))
     End Sub

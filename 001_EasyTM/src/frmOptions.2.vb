@@ -11,6 +11,7 @@ Partial Public Class frmOptions
     Inherits System.Windows.Forms.Form
 
 #Region " Declarations des variables d'instance (Attributes) "
+    Private j, k As Integer
 #End Region 'Variables d'instance
 
 #Region " Constructeurs (Constructors) "
@@ -174,7 +175,7 @@ Partial Public Class frmOptions
             oItem.SubItems.Add(oNode.SelectSingleNode("param").InnerText)
         Next
 
-        For Each oWiki In clsWiki.SearchList()
+        For Each oWiki In clsWiki.SearchList
             oItem = lstSearch.Items.Add(oWiki.Name)
             oItem.Checked = oWiki.Active
             oItem.Tag = oWiki

@@ -39,7 +39,7 @@ Public Class frmSplash
 
     Private Sub SplashScreen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '1 - Image
-        Me.BackgroundImage = Image.FromFile(Path.Combine(goPar.Param("AppPath"), "Ress\splash.jpg"))
+        Me.BackgroundImage = Image.FromFile(Path.Combine(goPar.Param("AppPath"), "Ress\splash.jpg").Replace("\"c, Path.DirectorySeparatorChar))
         Me.lblVer.Text = "Ver " & My.Application.Info.Version.ToString(3)
         '2 - Sound
         Try

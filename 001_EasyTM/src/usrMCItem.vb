@@ -34,19 +34,19 @@ Public Class usrMCItem
         RemoveHandler cboEnv.SelectedIndexChanged, AddressOf cboEnv_SelectedIndexChanged
 
         Select Case moMCItem.Mode
-            Case WizardMode.BelongsLocator
+            Case eModeLocation.Locateur
                 txtURL.Text = moMCItem.LocatorURL
                 txtURL.Enabled = False
                 optLocator.Checked = True
-            Case WizardMode.BelongsUpload
+            Case eModeLocation.Disque
                 txtURL.Text = ""
                 txtURL.Enabled = False
                 optUpload.Checked = True
-            Case WizardMode.BelongsURL
+            Case eModeLocation.URLSimple
                 txtURL.Text = moMCItem.UserURL
                 txtURL.Enabled = True
                 optURL.Checked = True
-            Case WizardMode.BelongsIgnore
+            Case eModeLocation.VaPasFaireLeCon
                 txtURL.Text = ""
                 txtURL.Enabled = False
                 optIgnore.Checked = True
@@ -96,16 +96,16 @@ Public Class usrMCItem
         ' one sets the mode.
         If rbChanged.Checked Then
             If rbChanged Is optLocator Then
-                moMCItem.Mode = WizardMode.BelongsLocator
+                moMCItem.Mode = eModeLocation.Locateur
             End If
             If rbChanged Is optUpload Then
-                moMCItem.Mode = WizardMode.BelongsUpload
+                moMCItem.Mode = eModeLocation.Disque
             End If
             If rbChanged Is optURL Then
-                moMCItem.Mode = WizardMode.BelongsURL
+                moMCItem.Mode = eModeLocation.URLSimple
             End If
             If rbChanged Is optIgnore Then
-                moMCItem.Mode = WizardMode.BelongsIgnore
+                moMCItem.Mode = eModeLocation.VaPasFaireLeCon
             End If
             DisplayItem()
         End If
