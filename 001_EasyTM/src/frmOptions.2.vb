@@ -239,7 +239,7 @@ Partial Public Class frmOptions
         For Each sDir In aDir
             ' Only the folder suffix is listed. With sPar "Skin", AppPath\Interface\Skin_Blue
             ' shows as "Blue", which is the value stored in the matching parameter.
-            scol = oList.Items.Add(sDir.Replace(System.IO.Path.Combine(goPar.Param("AppPath"), "Interface" & "\" & sPar & "_"), ""))
+            scol = oList.Items.Add(sDir.Replace(System.IO.Path.Combine(goPar.Param("AppPath"), System.IO.Path.Combine("Interface", sPar & "_")), ""))
             ' The entry equal to the current parameter is preselected. If none match, the list
             ' keeps no selection.
             If oList.Items.Item(scol) = goPar.Param(sPar) Then
