@@ -1,0 +1,51 @@
+Imports DRABETRO.Data
+
+''' <summary>
+''' The program state that frmMenu.InitAll builds, made once for the tests in their own program
+''' folder (the tests' output folder, which holds Interface, Ress and Data like bin/), and the
+''' stand-in installs of the editions.
+''' </summary>
+Friend Module TestProgram
+    Public ReadOnly sRoot As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "..", ".."))
+    Public ReadOnly sData As String = Path.Combine(Application.StartupPath, "Data")
+    Public ReadOnly sGames As String = Path.Combine(Path.GetTempPath(), "EasyTMTests", "Games")
+    Private mbStarted As Boolean
+
+    ''' <summary>
+    ''' Log, Data folders, parameters, skin, translations and the games, as at start; the editions
+    ''' named are laid out as stand-in installs first.
+    ''' </summary>
+    Public Sub Start(ByVal ParamArray sCodes() As String)
+        For Each sCode As String In sCodes
+            LayGame(sCode)
+        Next
+        If mbStarted And sCodes.Length = 0 Then Return
+        If Not mbStarted Then
+            Log.InitLog(Path.Combine(sData, "EasyTMLog.txt"), True)
+            For Each sDir As String In New String() {"Backup", "TMUP", "Temp", "Log", "Video", "Param", "Music"}
+                Directory.CreateDirectory(Path.Combine(sData, sDir))
+            Next
+            Toto.InitParams(Application.StartupPath, sData)
+            Toto.InitSkin()
+            Toto.goTrad = New Traductor(Path.Combine(Application.StartupPath, "Interface", "Lang_English", "Lang_Global.xml"))
+        End If
+        For Each sCode As String In sCodes
+            Toto.goPar(sCode & "Path") = Path.Combine(sGames, sCode)
+        Next
+        Toto.InitGames()
+        mbStarted = True
+    End Sub
+
+    ''' <summary>
+    ''' A stand-in install of one edition (stubs/layout-game.sh), made once per run.
+    ''' </summary>
+    Public Sub LayGame(ByVal sCode As String)
+        If Directory.Exists(Path.Combine(sGames, sCode)) Then Return
+        Dim oInfo As New ProcessStartInfo("/bin/sh", """" & Path.Combine(sRoot, "stubs", "layout-game.sh") & """ " & sCode & " """ & Path.Combine(sGames, sCode) & """")
+        oInfo.UseShellExecute = False
+        oInfo.RedirectStandardOutput = True
+        Dim oProc As Process = Process.Start(oInfo)
+        oProc.StandardOutput.ReadToEnd()
+        oProc.WaitForExit()
+    End Sub
+End Module
