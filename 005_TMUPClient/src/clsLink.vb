@@ -523,7 +523,7 @@ Friend Class clsLink
 
                 ' The file name goes through sUserFile, so a MAP lands under the FolderMap
                 ' subfolder of the type's path.
-                sFOut = moGame.TypeGet(sType).Path(moGame, sEnv, sUserFile(sType, sfilename), "")
+                sFOut = moGame.TypeGet(sType).Path(moGame, sEnv, sUserFile(sType, ""), sfilename)
 
 
                 ReDim sData(iSize - 1)
