@@ -124,10 +124,10 @@ Public Class ComLibTests
         Assert.Equal("SKIN", oRes.TypeShortList(0))
         Assert.Equal("BAY", oRes.EnvShortList(0))
 
-        ' An archive entry extracted as <guid>_<escaped path> is analysed on its path.
+        ' An archive entry extracted under the temp folder is analysed on its path in the archive.
         Dim sTemp As String = Path.Combine(msDir, "Temp")
-        Dim sEntry As String = Path.Combine(sTemp, "0f1e_" & Web.HttpUtility.UrlEncode("Tracks\Replays\r.Replay.Gbx"))
-        Directory.CreateDirectory(sTemp)
+        Dim sEntry As String = Path.Combine(sTemp, "Tracks", "Replays", "r.Replay.Gbx")
+        Directory.CreateDirectory(Path.GetDirectoryName(sEntry))
         File.WriteAllText(sEntry, "x")
         Dim oEntry As New clsRessource(sEntry, sTemp & Path.DirectorySeparatorChar)
         oEntry.CheckGames(New Hashtable)

@@ -252,7 +252,7 @@ Public Class frmChecker
         If sEnv.Trim = "" Or sEnv Like "* *" Then Return False
 
         Try
-            Dim oCurgame As TMGame = CType(goGames(TMUP.Tools.GetGameFromEnv(sEnv, 0)), TMGame)
+            Dim oCurgame As TMGame = CType(goGames(TMUP.Tools.GetGameFromEnv(sEnv, IIf(moMap.bIsTMU, 1, 0))), TMGame)
             ' Only the file name of sTarget is kept. The folder comes from the type's path and
             ' sUserFile.
             Dim sDestDir As String = Path.Combine(oCurgame.TypeGet(sType).Path(oCurgame, sEnv, "", ""), sUserFile(sType, Path.GetFileName(sTarget)))
@@ -268,7 +268,7 @@ Public Class frmChecker
                 End If
             End If
             ' Logged only after the copy has succeeded.
-            LogEntry(sType, sEnv, sDestDir, "Map'O'Checker", 0)
+            LogEntry(sType, sEnv, sDestDir, "Map'O'Checker", IIf(moMap.bIsTMU, 1, 0))
 
             Return True
 

@@ -133,7 +133,7 @@ Public Class frmMapFilter
             Next
         End If
 
-        asFile = Directory.GetFiles(sSource, "*.challenge.gbx")
+        asFile = Directory.GetFiles(sSource, "*.Challenge.Gbx")
 
         For Each sFile In asFile
             PSortFile(sFile, sTarget, bMove)

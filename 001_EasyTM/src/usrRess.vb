@@ -467,7 +467,7 @@ Public Class usrRess
         Dim oItem As ListViewItem, oZip As ZipOutputStream, sEnv As String = ""
         Me.Parent.Cursor = Cursors.WaitCursor
         For Each oItem In IIf(bFull, Me.lstRess.Items, Me.lstRess.SelectedItems)
-            If oItem.SubItems(6).Text Like "* *" And oItem.SubItems(6).Text.Trim = "" Then Continue For
+            If oItem.SubItems(6).Text Like "* *" Or oItem.SubItems(6).Text.Trim = "" Then Continue For
 
             ' The first row that is not skipped fixes the reference game.
             If sEnv = "" Then sEnv = TMUP.Tools.GetGameFromEnv(oItem.SubItems(6).Text, IIf(bFavorTMU, 1, -1))

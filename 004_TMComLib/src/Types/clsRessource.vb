@@ -154,13 +154,13 @@ Public Class clsRessource
 
                 Select Case miSource
 
-                    Case TypeRess.CACHE, TypeRess.HD, TypeRess.GAME
+                    Case TypeRess.ZIP, TypeRess.HD, TypeRess.GAME
                         AnalysePath(msAnalysePath)
                         If bDeep Then
                             AnalyseFile(msFullPath)
                         End If
 
-                    Case TypeRess.ZIP
+                    Case TypeRess.CACHE
                         Try
                             ' Suppresion du prefixe GUID + _
                             msAnalysePath = HttpUtility.UrlDecode(msAnalysePath.Split(New Char() {"_"c}, 2)(1))
