@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Game stand-in: copied under each game, launcher and shooter executable name of the editions
-''' (stubs/layout-game.sh). Appends its name and command line to started.log in its folder; given
-''' /shootvideo=&lt;replay&gt; it writes that replay of GameData\Tracks\Replays as a video*.avi beside it.
+''' (stubs/layout-game.sh), and served as the update setup. Appends its name and command line to
+''' started.log in its folder; given /shootvideo=&lt;replay&gt; it writes that replay of
+''' GameData\Tracks\Replays as a video*.avi beside it.
 ''' </summary>
 Module GameStub
     Function Main(ByVal args() As String) As Integer

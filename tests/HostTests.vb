@@ -1,0 +1,219 @@
+Imports System.Net
+Imports System.Reflection
+Imports Microsoft.Win32
+
+''' <summary>
+''' The stand-ins reached through the program (issue 6) and the tray menu's play, link, video, tool,
+''' wiki and update jobs from their start.
+''' </summary>
+Public Class HostTests
+    Implements IDisposable
+
+    Private moWeb As Process
+    Private ReadOnly moProxy As IWebProxy = WebRequest.DefaultWebProxy
+    Private ReadOnly msMenuXml As String = Path.Combine(TestProgram.sData, "Param", "Menu.xml")
+    Private ReadOnly msTools As String = Path.Combine(TestProgram.sGames, "Tools")
+    Private WithEvents moTimer As New Timer With {.Interval = 500, .Enabled = True}
+    Private ReadOnly moBoxes As New List(Of String)
+
+    ''' <summary>
+    ''' Closes message boxes, keeping their text (Mono's field): Process.Start of a URL or document
+    ''' fails here, and the update check and the community code check tell.
+    ''' </summary>
+    Private Sub CloseBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles moTimer.Tick
+        For Each oForm As Form In New ArrayList(Application.OpenForms)
+            If Not oForm.GetType.Name.Contains("MessageBox") Then Continue For
+            moBoxes.Add(CStr(oForm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oForm)))
+            oForm.Close()
+        Next
+    End Sub
+
+    Private Shared Sub Handler(ByVal oForm As Form, ByVal sName As String, Optional ByVal e As EventArgs = Nothing)
+        oForm.GetType.GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, New Object() {Nothing, e})
+    End Sub
+
+    Private Shared Function WaitFor(ByVal fDone As Func(Of Boolean)) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(30)
+        Do Until fDone() Or Now > dtEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Return fDone()
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oTcp.Start()
+        FreePort = CType(oTcp.LocalEndpoint, IPEndPoint).Port
+        oTcp.Stop()
+    End Function
+
+    ''' <summary>
+    ''' The web stand-in on a free port, set as the proxy through the ProxyIP/ProxyPort options.
+    ''' </summary>
+    Private Sub StartWeb()
+        TestProgram.Start()
+        Dim iPort As Integer = FreePort()
+        moWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe"), iPort, Path.Combine(TestProgram.sRoot, "stubs", "web"))) With {.UseShellExecute = False})
+        WaitFor(Function()
+                    Try
+                        Using New Sockets.TcpClient("127.0.0.1", iPort)
+                        End Using
+                        Return True
+                    Catch
+                        Return False
+                    End Try
+                End Function)
+        Toto.goPar("ProxyIP") = "127.0.0.1"
+        Toto.goPar("ProxyPort") = iPort
+        Toto.InitProxy()
+    End Sub
+
+    ''' <summary>
+    ''' The tray menu as InitAll builds it (no splash), with the TMS stand-in, then the web stand-in.
+    ''' </summary>
+    Private Function NewMenu() As frmMenu
+        TestProgram.Start()
+        File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
+        NewMenu = New frmMenu
+        NewMenu.SysIcon.Visible = False
+        TestProgram.Start("TMS")
+        NewMenu.InitGames()
+        NewMenu.InitGameMenu()
+        StartWeb()
+    End Function
+
+    Private Shared Function Item(ByVal oMenu As ToolStripMenuItem, ByVal sText As String) As ToolStripItem
+        Return oMenu.DropDownItems.Cast(Of ToolStripItem).First(Function(o) o.Text = sText)
+    End Function
+
+    Private Function Tool(ByVal sName As String) As String
+        Directory.CreateDirectory(msTools)
+        Tool = Path.Combine(msTools, sName)
+        File.Copy(Path.Combine(TestProgram.sRoot, "stubs", "GameStub", "bin", "Debug", "GameStub.exe"), Tool, True)
+    End Function
+
+    <Fact>
+    Public Sub GroupJoinedAndLeft()
+        StartWeb()
+        Toto.goPar("TMULogin") = "player1"
+        Toto.goPar("TMUCCode") = "CODE1234"
+        Assert.True(Toto.RegisterEasyTMGroup(True))
+        Assert.True(Toto.RegisterEasyTMGroup(False))
+    End Sub
+
+    <Fact>
+    Public Sub CommunityCodeChecked()
+        StartWeb()
+        Using oForm As New frmOptions(0)
+            oForm.txtTMULogin.Text = "player1"
+            oForm.txtTMUCCode.Text = "CODE1234"
+            Handler(oForm, "cmdCheck_Click")
+        End Using
+        Assert.Equal(New String() {"The login and community code are right."}, moBoxes)
+    End Sub
+
+    <Fact>
+    Public Sub SplashShowsCount()
+        StartWeb()
+        Using oSplash As New frmSplash(False)
+            Assert.True(WaitFor(Function() oSplash.lnkDL.Text.Trim <> ""))
+            Assert.Matches("^ \d+ users !$", oSplash.lnkDL.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GameAndLauncherStartedWithConfigAfterSetIP()
+        Using oMenu As frmMenu = NewMenu()
+            Toto.goPar("ModIP") = "1"
+            Dim sGame As String = Toto.goGames("TMS").PathGame
+            Dim sLog As String = Path.Combine(sGame, "started.log")
+            File.Delete(sLog)
+            File.WriteAllText(Path.Combine(sGame, "Default.SystemConfig.Gbx"), "Stand-in" & vbLf & "192.0.2.1:2350" & vbLf)
+            Dim oItems = oMenu.mnuTMSGame.DropDownItems.Cast(Of ToolStripItem)()
+            oItems.First(Function(o) "".Equals(o.Tag)).PerformClick()
+            oItems.Last(Function(o) "Fast".Equals(o.Tag)).PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(sLog) AndAlso File.ReadAllLines(sLog).Length = 2))
+            Assert.Equal(New String() {"TmSunrise.exe ", "TmSunriseLauncher.exe /config=Fast.SystemConfig.Gbx"}, File.ReadAllLines(sLog).OrderBy(Function(s) s).ToArray())
+            Assert.Equal("Stand-in" & vbLf & "127.0.0.1:2350", File.ReadAllText(Path.Combine(sGame, "Default.SystemConfig.Gbx")).Replace(vbCrLf, vbLf).Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LinksInMenus()
+        File.WriteAllText(msMenuXml, "<menu><item id=""W""><type>2</type><name>MyWeb</name><location>http://web.example/</location><param /></item>" & _
+                          "<item id=""C""><type>3</type><name>MyCup</name><location>http://cup.example/</location><param /></item></menu>")
+        Using oMenu As frmMenu = NewMenu()
+            Assert.Equal("http://web.example/", Item(oMenu.mnuComWeb, "MyWeb").Tag)
+            Assert.Equal("http://cup.example/", Item(oMenu.mnuComCompet, "MyCup").Tag)
+            Assert.Equal(Toto.goGames("TMS").TmWebSite(False), oMenu.mnuTMSGame.DropDownItems.Cast(Of ToolStripItem).First(Function(o) Convert.ToString(o.Tag).StartsWith("http")).Tag)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VideoDownloadedOnFirstUse()
+        Dim sVideo As String = Path.Combine(TestProgram.sData, "Video", "VideoTuto1FR.wmv")
+        File.Delete(sVideo)
+        Using oMenu As frmMenu = NewMenu()
+            oMenu.mnuVideo.DropDownItems(0).PerformClick()
+        End Using
+        Assert.Equal(File.ReadAllBytes(Path.Combine(TestProgram.sRoot, "stubs", "web", "www.tmup-links.org", "download", "video", "VideoTuto1FR.wmv")), File.ReadAllBytes(sVideo))
+    End Sub
+
+    <Fact>
+    Public Sub CustomAppAndTeamSpeakStarted()
+        File.WriteAllText(msMenuXml, String.Format("<menu><item id=""T""><type>1</type><name>MyTool</name><location>{0}</location><param>-x</param></item></menu>", Tool("MyTool.exe")))
+        Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\teamspeak\DefaultIcon").SetValue("", Tool("TeamSpeak.exe"))
+        Dim sLog As String = Path.Combine(msTools, "started.log")
+        File.Delete(sLog)
+        Using oMenu As frmMenu = NewMenu()
+            Item(oMenu.mnuToolsExt, "MyTool").PerformClick()
+            oMenu.mnuComTS.PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(sLog) AndAlso File.ReadAllLines(sLog).Length = 2))
+        End Using
+        Assert.Equal(New String() {"MyTool.exe -x", "TeamSpeak.exe ts.example:8767?nickname=EasyTM?loginname=?password=?channel=Trackmania"}, File.ReadAllLines(sLog).OrderBy(Function(s) s).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub WikiSearchModeChosenAndSearched()
+        Using oMenu As frmMenu = NewMenu()
+            oMenu.mnuWikiChkFull.PerformClick()
+            Assert.Equal("2", Toto.goPar("WikiSearch"))
+            Assert.False(oMenu.mnuWikiChkTitle.Checked)
+            oMenu.txtToolWiki.Text = "Stadium"
+            Handler(oMenu, "txtToolWiki_Type", New KeyPressEventArgs(ChrW(Keys.Return)))
+            Assert.NotEqual("Stadium", oMenu.txtToolWiki.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateListShownAndSetupRun()
+        Dim sLog As String = Path.Combine(Path.GetTempPath(), "started.log")
+        File.Delete(sLog)
+        Using oMenu As frmMenu = NewMenu()
+            Registry.LocalMachine.CreateSubKey("SOFTWARE\Nadeo\TmTools\EasyTM").SetValue("Version", "1.0.0")
+            Handler(oMenu, "mnuAboutCheck_Click")
+            Dim oList As Form = Application.OpenForms.Cast(Of Form).First(Function(o) o.Name = "frmList")
+            DirectCast(oList.Controls.Find("cmdDownload", True)(0), Button).PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(sLog)))
+        End Using
+        Assert.Contains("EasyUpdate_Setup.exe", File.ReadAllText(sLog))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckFailsWithoutServer()
+        TestProgram.Start()
+        WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", FreePort())
+        Assert.Equal(2, Toto.InitUpdate())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        moTimer.Dispose()
+        If moWeb IsNot Nothing Then moWeb.Kill() : moWeb.WaitForExit()
+        File.Delete(msMenuXml)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Classes\teamspeak", False)
+        Toto.goPar("ProxyIP") = ""
+        Toto.goPar("TMULogin") = ""
+        WebRequest.DefaultWebProxy = moProxy
+    End Sub
+End Class
