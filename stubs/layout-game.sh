@@ -26,6 +26,9 @@ mkdir -p "$CONF" "$CACHE"
 for E in $ENVS; do
   mkdir -p "$GAME/GameData/$E/Media/Texture/Image" "$GAME/GameData/$E/Media/Audio/Sound/wav" "$GAME/GameData/Skins/$E/Mod"
 done
+MUSIC="$ENVS Menu"; [ "$1" = TMU ] && MUSIC="Speed Alpine Rally Island Coast Bay Stadium Menu"
+mkdir -p "$GAME/GameData/Music"
+for M in $MUSIC; do head -c 8000 /dev/zero > "$GAME/GameData/Music/$M.mp3"; done
 printf 'Stand-in config of %s (Default)\n192.0.2.1:2350\n' "$1" > "$CONF/Default.SystemConfig.Gbx"
 printf 'Stand-in config of %s (Fast)\n192.0.2.1:2350\n' "$1" > "$CONF/Fast.SystemConfig.Gbx"
 EXE="$HERE/GameStub/bin/Debug/GameStub.exe"

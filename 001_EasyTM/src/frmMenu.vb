@@ -88,6 +88,9 @@ Public Class frmMenu
         'Init program objects
         InitApplis()
 
+        'Radio alarms
+        InitRadio(True)
+
         'Display
         SysIcon.Visible = True
 
@@ -253,12 +256,12 @@ Public Class frmMenu
         If IO.File.Exists(sFile) Then
             If DialogResult.OK = MessageBox.Show(moTrad.Trad("FIRSTSTART"), My.Application.Info.ProductName, _
                                                  MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) Then
-                ' Nothing as the sender selects the parameterless frmOptions. Closing it runs
+                ' Nothing as the sender opens frmOptions on its first page. Closing it runs
                 ' every Init* again.
                 mnuOptions_Click(Nothing, Nothing)
             End If
 
-            mnuChangeLog_Click(Nothing, Nothing)
+            mnuChangeLog_Click(mnuChangeLog, Nothing)
 
             IO.File.Delete(sFile)
             oLog.Success()
@@ -914,7 +917,7 @@ Public Class frmMenu
         If sender Is mnuToolsExtOpt Then oOptions = New frmOptions(7)
         If sender Is mnuComCompetOpt Then oOptions = New frmOptions(7)
         If sender Is mnuComWebOpt Then oOptions = New frmOptions(7)
-        If sender Is Nothing Then oOptions = New frmOptions()
+        If sender Is Nothing Then oOptions = New frmOptions(0)
 
         oOptions.ShowDialog()
         oOptions.Dispose()
