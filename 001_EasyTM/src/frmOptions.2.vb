@@ -177,8 +177,8 @@ Partial Public Class frmOptions
 
         For Each oWiki In clsWiki.SearchList
             oItem = lstSearch.Items.Add(oWiki.Name)
-            oItem.Checked = oWiki.Active
             oItem.Tag = oWiki
+            oItem.Checked = oWiki.Active
         Next
         'Ftp
         txtFTPSrv.Text = goPar.Param("FTPSrv")
@@ -435,10 +435,10 @@ Partial Public Class frmOptions
             Case 0
                 ' Starts at 1 when 0, then changes sign on each click of the same column.
                 j = IIf(j = 0, 1, -j)
-                lstMenu.ListViewItemSorter = New ListViewItemComparer(1, j, "")
+                lstMenu.ListViewItemSorter = New ListViewItemComparer(0, j, "")
             Case 1
                 k = IIf(k = 0, 1, -k)
-                lstMenu.ListViewItemSorter = New ListViewItemComparer(2, k, "")
+                lstMenu.ListViewItemSorter = New ListViewItemComparer(1, k, "")
         End Select
     End Sub
 

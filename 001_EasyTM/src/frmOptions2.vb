@@ -12,9 +12,9 @@ Partial Public Class frmOptions
     Private Sub cmdDel_Search_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDel_Search.Click
         If lstSearch.SelectedItems(0) IsNot Nothing Then
             Dim oWiki As clsWiki = DirectCast(lstSearch.SelectedItems(0).Tag, clsWiki)
-            ' SearchList is keyed by Name. The list item is removed afterwards, while it is still
-            ' the selected one.
-            clsWiki.SearchList.Remove(oWiki.Name)
+            ' SearchList holds the engine objects. The list item is removed afterwards, while it is
+            ' still the selected one.
+            clsWiki.SearchList.Remove(oWiki)
             lstSearch.Items.Remove(lstSearch.SelectedItems(0))
         End If
     End Sub

@@ -42,7 +42,7 @@ Public Class frmShooter
 
     Private Sub InitForm()
         Panel1.BackgroundImage = Image.FromFile(goListImg.Item("BAN_SHOOTER"))
-        If IO.File.Exists(IO.Path.Combine(msDirGame, "TMNShooter.exe")) Then
+        If IO.File.Exists(IO.Path.Combine(msDirGame, "TmNationsShooter.exe")) Then
             lblShooter.Text = moTrad.Trad("MSG_OKSHOOT")
             cmdShoot.Enabled = True
         Else

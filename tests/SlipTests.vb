@@ -1,0 +1,212 @@
+Imports System.Net
+Imports System.Reflection
+Imports TMComLib.Game
+
+''' <summary>
+''' The jobs of issue 7 run from their start with the stand-ins: puzzle replay, shooter, upload,
+''' radio alarm, Options search engines and Menus sorting.
+''' </summary>
+Public Class SlipTests
+    Implements IDisposable
+
+    Private ReadOnly moProcs As New List(Of Process)
+    Private ReadOnly moProxy As IWebProxy = WebRequest.DefaultWebProxy
+    Private WithEvents moTimer As New Timer With {.Interval = 20000, .Enabled = True}
+
+    ''' <summary>
+    ''' Closes the open message boxes, on their own threads. The timer calls it after 20 s, so that
+    ''' a failing job fails its test instead of blocking the run.
+    ''' </summary>
+    Private Function CloseBoxes() As Boolean
+        For Each oForm As Form In New ArrayList(Application.OpenForms)
+            If oForm.GetType.Name.Contains("MessageBox") Then oForm.BeginInvoke(New MethodInvoker(AddressOf oForm.Close)) : CloseBoxes = True
+        Next
+    End Function
+
+    Private Sub moTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles moTimer.Tick
+        CloseBoxes()
+    End Sub
+
+    Private Shared Sub Handler(ByVal oForm As Object, ByVal sName As String, Optional ByVal e As EventArgs = Nothing)
+        oForm.GetType.GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, New Object() {Nothing, e})
+    End Sub
+
+    Private Function StartServer(ByVal sExe As String, ByVal sArgs As String) As Integer
+        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oTcp.Start()
+        Dim iPort As Integer = CType(oTcp.LocalEndpoint, IPEndPoint).Port
+        oTcp.Stop()
+        moProcs.Add(Process.Start(New ProcessStartInfo(sExe, String.Format(sArgs, iPort)) With {.UseShellExecute = False}))
+        For i As Integer = 1 To 100
+            Try
+                Using New Sockets.TcpClient("127.0.0.1", iPort)
+                End Using
+                Exit For
+            Catch
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return iPort
+    End Function
+
+    ''' <summary>
+    ''' The web stand-in, reached through the program's proxy options.
+    ''' </summary>
+    Private Sub StartWeb()
+        Dim sWeb As String = Path.Combine(TestProgram.sRoot, "stubs", "web")
+        Toto.goPar("ProxyIP") = "127.0.0.1"
+        Toto.goPar("ProxyPort") = StartServer("mono", """" & Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe") & """ {0} """ & sWeb & """")
+        Toto.InitProxy()
+    End Sub
+
+    Private Shared Function WaitFor(ByVal fDone As Func(Of Boolean)) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(40)
+        Do Until fDone() Or Now > dtEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Return fDone()
+    End Function
+
+    <Fact>
+    Public Sub PuzzleReplayDownloadedAndInstalled()
+        TestProgram.Start("TMS")
+        StartWeb()
+        Dim oGame As TMGame = Toto.goGames("TMS")
+        File.WriteAllText(Path.Combine(oGame.PathUser, "Profiles", "Solver.Profile.Gbx"), "profile")
+        Dim sReplay As String = Path.Combine(oGame.PathUser, "Tracks", "Replays", "Autosaves", "Solver_Tight Budget.Replay.")
+        File.Delete(sReplay & "txt") : File.Delete(sReplay & "bak")
+        File.WriteAllText(sReplay & "Gbx", "mine")
+        Using oForm As New frmSolver(oGame)
+            oForm.Show()
+            oForm.cboProfile.SelectedItem = "Solver"
+            oForm.tvwPuzzle.SelectedNode = oForm.tvwPuzzle.Nodes(0).Nodes(4)
+            Handler(oForm, "cmdDL_Click")
+        End Using
+        Assert.Equal(File.ReadAllText(Path.Combine(TestProgram.sRoot, "stubs", "web", "www.tm-community.com", "puzzles", "replays", "TMC_TightBudget.Replay.Gbx")), File.ReadAllText(sReplay & "Gbx"))
+        Assert.True(File.Exists(sReplay & "txt"))
+    End Sub
+
+    <Fact>
+    Public Sub ShooterDownloaded()
+        TestProgram.Start("TMN")
+        StartWeb()
+        Dim sShooter As String = Path.Combine(Toto.goGames("TMN").PathGame, "TmNationsShooter.exe")
+        File.Delete(sShooter)
+        Using oForm As New frmShooter(Toto.goGames("TMN"))
+            Assert.False(oForm.cmdShoot.Enabled)
+            Handler(oForm, "cmdChange_Click")
+            Assert.True(oForm.cmdShoot.Enabled)
+        End Using
+        Assert.True(File.Exists(sShooter))
+    End Sub
+
+    <Fact>
+    Public Sub VideoShotAndRenamed()
+        TestProgram.Start("TMN")
+        Dim sGame As String = Toto.goGames("TMN").PathGame
+        Dim sReplay As String = Path.Combine(TestProgram.sGames, "Shot.Replay.Gbx")
+        File.WriteAllText(sReplay, "replay")
+        File.Delete(Path.Combine(sGame, "Shot.avi"))
+        Using oForm As New frmShooter(Toto.goGames("TMN"))
+            oForm.lstRep.Items.Add(New clsGenItem(sReplay, "Shot.Replay.Gbx"))
+            oForm.lstRep.SelectedIndex = 0
+            oForm.chkRename.Checked = True
+            Handler(oForm, "cmdShoot_Click")
+            Assert.True(WaitFor(Function() File.Exists(Path.Combine(sGame, "Shot.avi"))))
+            Assert.True(WaitFor(AddressOf CloseBoxes))
+        End Using
+        Assert.Equal("replay", File.ReadAllText(Path.Combine(sGame, "Shot.avi")))
+    End Sub
+
+    <Fact>
+    Public Sub FileUploadedWithLink()
+        TestProgram.Start("TMN")
+        Dim sFtp As String = Path.Combine(TestProgram.sGames, "ftp")
+        Directory.CreateDirectory(Path.Combine(sFtp, "maps"))
+        File.Delete(Path.Combine(sFtp, "maps", "Up.Replay.Gbx"))
+        Dim sFile As String = Path.Combine(TestProgram.sGames, "Up.Replay.Gbx")
+        File.WriteAllText(sFile, "upload")
+        Toto.goPar("FTPSrv") = "127.0.0.1:" & StartServer("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p {0} -w -d """ & sFtp & """ -u up -P pw")
+        Toto.goPar("FTPPath") = "maps" : Toto.goPar("FTPUser") = "up" : Toto.goPar("FTPPwd") = "pw"
+        Toto.goPar("HTTPPath") = "files.example/maps"
+        Using oForm As New frmUploader()
+            oForm.chkAuto.Checked = False
+            oForm.cboFormat.SelectedIndex = 0
+            oForm.lstRess.AddFile(sFile, False)
+            Handler(oForm, "cmdUpload_Click")
+            Assert.Equal("[url]http://files.example/maps/Up.Replay.Gbx[/url]", oForm.txtLink.Text)
+        End Using
+        Assert.Equal("upload", File.ReadAllText(Path.Combine(sFtp, "maps", "Up.Replay.Gbx")))
+    End Sub
+
+    <Fact>
+    Public Sub AlarmOpensAlarmWindow()
+        TestProgram.Start("TMN")
+        Dim sRadio As String = Path.Combine(TestProgram.sGames, "Radio", "Radio.exe")
+        Directory.CreateDirectory(Path.GetDirectoryName(sRadio))
+        File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
+        File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
+        File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
+        Dim dtDue As Date = Now.AddSeconds(5)
+        File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
+            "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
+            Weekday(dtDue, FirstDayOfWeek.Monday), dtDue, sRadio))
+        Using oMenu As New frmMenu()
+            oMenu.SysIcon.Visible = False
+            Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
+            File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
+            Assert.True(bOpened)
+            Application.OpenForms.OfType(Of frmAlarm).Single().Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletedSearchEngineGoneAfterOK()
+        TestProgram.Start()
+        Dim sParam As String = Path.Combine(TestProgram.sData, "Param")
+        Dim sSearch As String = File.ReadAllText(Path.Combine(sParam, "Search.xml"))
+        File.WriteAllText(Path.Combine(sParam, "Search.xml"), _
+            "<metasearch><searchengine id=""A""><name>A</name><searchtitle>t</searchtitle><searchfulltext>f</searchfulltext><autoaddtm>0</autoaddtm><active>1</active></searchengine>" & _
+            "<searchengine id=""B""><name>B</name><searchtitle>t</searchtitle><searchfulltext>f</searchfulltext><autoaddtm>0</autoaddtm><active>1</active></searchengine></metasearch>")
+        clsWiki.LoadSearch()
+        Using oForm As New frmOptions(8)
+            oForm.Show()
+            oForm.lstSearch.Items(0).Selected = True
+            Handler(oForm, "cmdDel_Search_Click")
+            Handler(oForm, "cmdOK_Click")
+        End Using
+        clsWiki.LoadSearch()
+        Dim sLeft As String = String.Join("|", clsWiki.SearchList.Cast(Of clsWiki).Select(Function(o) o.Name))
+        File.WriteAllText(Path.Combine(sParam, "Search.xml"), sSearch)
+        File.Delete(Path.Combine(sParam, "Param.xml")) : File.Delete(Path.Combine(sParam, "Menu.xml"))
+        clsWiki.LoadSearch()
+        Assert.Equal("B", sLeft)
+    End Sub
+
+    <Fact>
+    Public Sub MenusSortedByClickedColumn()
+        TestProgram.Start()
+        Using oForm As New frmOptions(7)
+            oForm.Show()
+            oForm.lstMenu.Items.Clear()
+            oForm.lstMenu.Items.Add(New ListViewItem(New String() {"C", "2", "1"}))
+            oForm.lstMenu.Items.Add(New ListViewItem(New String() {"A", "3", "2"}))
+            oForm.lstMenu.Items.Add(New ListViewItem(New String() {"B", "1", "3"}))
+            Handler(oForm, "lstMenu_Trier", New ColumnClickEventArgs(0))
+            Assert.Equal("ABC", String.Concat(oForm.lstMenu.Items.Cast(Of ListViewItem).Select(Function(o) o.Text)))
+            Handler(oForm, "lstMenu_Trier", New ColumnClickEventArgs(1))
+            Assert.Equal("BCA", String.Concat(oForm.lstMenu.Items.Cast(Of ListViewItem).Select(Function(o) o.Text)))
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        moTimer.Dispose()
+        For Each oProc As Process In moProcs
+            oProc.Kill()
+            oProc.WaitForExit()
+        Next
+        Toto.goPar("ProxyIP") = ""
+        WebRequest.DefaultWebProxy = moProxy
+    End Sub
+End Class
