@@ -105,7 +105,7 @@ Public Class frmSplash
         ' InvokeRequired required compares the thread ID of the
         ' calling thread to the thread ID of the creating thread.
         ' If these threads are different, it returns true.
-        If Me.lnkDL.InvokeRequired Then
+        If Me.lnkDL.InvokeRequired AndAlso Me.lnkDL.IsHandleCreated Then
             Dim d As New SetTextCallback(AddressOf SetText)
             Me.Invoke(d, New Object() {sText})
         Else
