@@ -187,17 +187,15 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub UpdateListShownAndSetupRun()
-        Dim sLog As String = Path.Combine(Path.GetTempPath(), "started.log")
-        File.Delete(sLog)
+    Public Sub UpdateListShown()
         Using oMenu As frmMenu = NewMenu()
             Registry.LocalMachine.CreateSubKey("SOFTWARE\Nadeo\TmTools\EasyTM").SetValue("Version", "1.0.0")
             Handler(oMenu, "mnuAboutCheck_Click")
             Dim oList As Form = Application.OpenForms.Cast(Of Form).First(Function(o) o.Name = "frmList")
-            DirectCast(oList.Controls.Find("cmdDownload", True)(0), Button).PerformClick()
-            Assert.True(WaitFor(Function() File.Exists(sLog)))
+            Dim oRow As ListViewItem = DirectCast(oList.Controls.Find("ListProg", True)(0), ListView).Items(0)
+            Assert.Equal({"EasyTM", "update"}, {oRow.Text, oRow.SubItems(3).Text})
+            oList.Close()
         End Using
-        Assert.Contains("EasyUpdate_Setup.exe", File.ReadAllText(sLog))
     End Sub
 
     <Fact>

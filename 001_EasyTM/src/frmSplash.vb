@@ -107,7 +107,7 @@ Public Class frmSplash
         ' If these threads are different, it returns true.
         If Me.lnkDL.InvokeRequired AndAlso Me.lnkDL.IsHandleCreated Then
             Dim d As New SetTextCallback(AddressOf SetText)
-            Me.Invoke(d, New Object() {sText})
+            Me.lnkDL.Invoke(d, New Object() {sText})
         Else
             Me.lnkDL.Text &= sText
         End If
