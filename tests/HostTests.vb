@@ -168,6 +168,7 @@ Public Class HostTests
         File.Delete(sLog)
         Using oMenu As frmMenu = NewMenu()
             Item(oMenu.mnuToolsExt, "MyTool").PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(sLog)))
             oMenu.mnuComTS.PerformClick()
             Assert.True(WaitFor(Function() File.Exists(sLog) AndAlso File.ReadAllLines(sLog).Length = 2))
         End Using
