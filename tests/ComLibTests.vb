@@ -154,8 +154,10 @@ Public Class ComLibTests
         Using oKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\TMSunrise_is1")
             oKey.SetValue("InstallLocation", sFolder)
         End Using
-        Assert.True(New TMSunrise("").Present)
-        Assert.Equal(sFolder, New TMSunrise("").PathGame)
+        Dim oFound As New TMSunrise("")
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\TMSunrise_is1")
+        Assert.True(oFound.Present)
+        Assert.Equal(sFolder, oFound.PathGame)
         Assert.False(New TMNations(sFolder).Present)
         Assert.Equal(Path.Combine(sFolder, "GameData"), oGame.PathUser)
         Assert.Equal(sFolder, oGame.PathConf)

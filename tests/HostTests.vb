@@ -28,47 +28,6 @@ Public Class HostTests
         Next
     End Sub
 
-    Private Shared Sub Handler(ByVal oForm As Form, ByVal sName As String, Optional ByVal e As EventArgs = Nothing)
-        oForm.GetType.GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, New Object() {Nothing, e})
-    End Sub
-
-    Private Shared Function WaitFor(ByVal fDone As Func(Of Boolean)) As Boolean
-        Dim dtEnd As Date = Now.AddSeconds(30)
-        Do Until fDone() Or Now > dtEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Return fDone()
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        FreePort = CType(oTcp.LocalEndpoint, IPEndPoint).Port
-        oTcp.Stop()
-    End Function
-
-    ''' <summary>
-    ''' The web stand-in on a free port, set as the proxy through the ProxyIP/ProxyPort options.
-    ''' </summary>
-    Private Sub StartWeb()
-        TestProgram.Start()
-        Dim iPort As Integer = FreePort()
-        moWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe"), iPort, Path.Combine(TestProgram.sRoot, "stubs", "web"))) With {.UseShellExecute = False})
-        WaitFor(Function()
-                    Try
-                        Using New Sockets.TcpClient("127.0.0.1", iPort)
-                        End Using
-                        Return True
-                    Catch
-                        Return False
-                    End Try
-                End Function)
-        Toto.goPar("ProxyIP") = "127.0.0.1"
-        Toto.goPar("ProxyPort") = iPort
-        Toto.InitProxy()
-    End Sub
-
     ''' <summary>
     ''' The tray menu as InitAll builds it (no splash), with the TMS stand-in, then the web stand-in.
     ''' </summary>
@@ -80,7 +39,7 @@ Public Class HostTests
         TestProgram.Start("TMS")
         NewMenu.InitGames()
         NewMenu.InitGameMenu()
-        StartWeb()
+        moWeb = StartWeb()
     End Function
 
     Private Shared Function Item(ByVal oMenu As ToolStripMenuItem, ByVal sText As String) As ToolStripItem
@@ -95,7 +54,7 @@ Public Class HostTests
 
     <Fact>
     Public Sub GroupJoinedAndLeft()
-        StartWeb()
+        moWeb = StartWeb()
         Toto.goPar("TMULogin") = "player1"
         Toto.goPar("TMUCCode") = "CODE1234"
         Assert.True(Toto.RegisterEasyTMGroup(True))
@@ -104,7 +63,7 @@ Public Class HostTests
 
     <Fact>
     Public Sub CommunityCodeChecked()
-        StartWeb()
+        moWeb = StartWeb()
         Using oForm As New frmOptions(0)
             oForm.txtTMULogin.Text = "player1"
             oForm.txtTMUCCode.Text = "CODE1234"
@@ -115,7 +74,7 @@ Public Class HostTests
 
     <Fact>
     Public Sub SplashShowsCount()
-        StartWeb()
+        moWeb = StartWeb()
         Using oSplash As New frmSplash(False)
             Assert.True(WaitFor(Function() oSplash.lnkDL.Text.Trim <> ""))
             Assert.Matches("^ \d+ users !$", oSplash.lnkDL.Text)

@@ -27,15 +27,8 @@ Public Class SlipTests
         CloseBoxes()
     End Sub
 
-    Private Shared Sub Handler(ByVal oForm As Object, ByVal sName As String, Optional ByVal e As EventArgs = Nothing)
-        oForm.GetType.GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, New Object() {Nothing, e})
-    End Sub
-
     Private Function StartServer(ByVal sExe As String, ByVal sArgs As String) As Integer
-        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        Dim iPort As Integer = CType(oTcp.LocalEndpoint, IPEndPoint).Port
-        oTcp.Stop()
+        Dim iPort As Integer = FreePort()
         moProcs.Add(Process.Start(New ProcessStartInfo(sExe, String.Format(sArgs, iPort)) With {.UseShellExecute = False}))
         For i As Integer = 1 To 100
             Try
@@ -49,29 +42,10 @@ Public Class SlipTests
         Return iPort
     End Function
 
-    ''' <summary>
-    ''' The web stand-in, reached through the program's proxy options.
-    ''' </summary>
-    Private Sub StartWeb()
-        Dim sWeb As String = Path.Combine(TestProgram.sRoot, "stubs", "web")
-        Toto.goPar("ProxyIP") = "127.0.0.1"
-        Toto.goPar("ProxyPort") = StartServer("mono", """" & Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe") & """ {0} """ & sWeb & """")
-        Toto.InitProxy()
-    End Sub
-
-    Private Shared Function WaitFor(ByVal fDone As Func(Of Boolean)) As Boolean
-        Dim dtEnd As Date = Now.AddSeconds(40)
-        Do Until fDone() Or Now > dtEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Return fDone()
-    End Function
-
     <Fact>
     Public Sub PuzzleReplayDownloadedAndInstalled()
         TestProgram.Start("TMS")
-        StartWeb()
+        moProcs.Add(StartWeb())
         Dim oGame As TMGame = Toto.goGames("TMS")
         File.WriteAllText(Path.Combine(oGame.PathUser, "Profiles", "Solver.Profile.Gbx"), "profile")
         Dim sReplay As String = Path.Combine(oGame.PathUser, "Tracks", "Replays", "Autosaves", "Solver_Tight Budget.Replay.")
@@ -90,7 +64,7 @@ Public Class SlipTests
     <Fact>
     Public Sub ShooterDownloaded()
         TestProgram.Start("TMN")
-        StartWeb()
+        moProcs.Add(StartWeb())
         Dim sShooter As String = Path.Combine(Toto.goGames("TMN").PathGame, "TmNationsShooter.exe")
         File.Delete(sShooter)
         Using oForm As New frmShooter(Toto.goGames("TMN"))

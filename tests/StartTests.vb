@@ -166,10 +166,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub GroupJoinedAtStartAndLeftAfterOptions()
-        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        Dim iPort As Integer = CType(oTcp.LocalEndpoint, IPEndPoint).Port
-        oTcp.Stop()
+        Dim iPort As Integer = FreePort()
         Dim sStub As String = Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug")
         moWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1}", Path.Combine(sStub, "WebStub.exe"), iPort)) With {.UseShellExecute = False})
         For i As Integer = 1 To 100

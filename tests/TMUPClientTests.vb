@@ -50,10 +50,7 @@ Public Class TMUPClientTests
         Toto.goPar("Fast") = "0"
         msUser = CType(Toto.goGames("TMS"), TMGame).PathUser
         Directory.CreateDirectory(msWeb)
-        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        msHost = "tmup://127.0.0.1:" & CType(oTcp.LocalEndpoint, IPEndPoint).Port & "/"
-        oTcp.Stop()
+        msHost = "tmup://127.0.0.1:" & FreePort() & "/"
         moServer.Prefixes.Add(msHost.Replace("tmup:", "http:"))
         moServer.Start()
         Dim oThread As New Thread(AddressOf Serve)

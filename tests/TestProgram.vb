@@ -48,4 +48,48 @@ Friend Module TestProgram
         oProc.StandardOutput.ReadToEnd()
         oProc.WaitForExit()
     End Sub
+
+    Public Function FreePort() As Integer
+        Dim oTcp As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oTcp.Start()
+        FreePort = CType(oTcp.LocalEndpoint, Net.IPEndPoint).Port
+        oTcp.Stop()
+    End Function
+
+    ''' <summary>
+    ''' Runs the message loop until fDone, 40 s at most.
+    ''' </summary>
+    Public Function WaitFor(ByVal fDone As Func(Of Boolean)) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(40)
+        Do Until fDone() Or Now > dtEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Return fDone()
+    End Function
+
+    Public Sub Handler(ByVal oForm As Object, ByVal sName As String, Optional ByVal e As EventArgs = Nothing)
+        oForm.GetType.GetMethod(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oForm, New Object() {Nothing, e})
+    End Sub
+
+    ''' <summary>
+    ''' The web stand-in on a free port, set as the proxy through the ProxyIP/ProxyPort options.
+    ''' </summary>
+    Public Function StartWeb() As Process
+        Start()
+        Dim iPort As Integer = FreePort()
+        StartWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe"), iPort, Path.Combine(sRoot, "stubs", "web"))) With {.UseShellExecute = False})
+        WaitFor(Function()
+                    Try
+                        Using New Net.Sockets.TcpClient("127.0.0.1", iPort)
+                        End Using
+                        Return True
+                    Catch
+                        Return False
+                    End Try
+                End Function)
+        Toto.goPar("ProxyIP") = "127.0.0.1"
+        Toto.goPar("ProxyPort") = iPort
+        Toto.InitProxy()
+    End Function
 End Module

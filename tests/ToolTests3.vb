@@ -27,13 +27,6 @@ Public Class Servers3
         Run("mono", """" & Path.Combine(sWeb, "WebStub.exe") & """ " & iWeb & " """ & Path.Combine(TestProgram.sRoot, "stubs", "web") & """", iWeb)
     End Sub
 
-    Friend Shared Function FreePort() As Integer
-        Dim oTcp As New TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        FreePort = CType(oTcp.LocalEndpoint, IPEndPoint).Port
-        oTcp.Stop()
-    End Function
-
     Private Sub Run(ByVal sExe As String, ByVal sArgs As String, ByVal iPort As Integer)
         Dim oInfo As New ProcessStartInfo(sExe, sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         Dim oProc As Process = Process.Start(oInfo)
@@ -338,7 +331,7 @@ Public Class ToolTests3
         NewFile(msAutosaves, sProfile & "_Work Around.Replay.Gbx", "mine")
         Dim oForm As frmSolver = NewSolver(sProfile)
         Pick(oForm, sProfile, "Work Around")
-        SetProxy(Servers3.FreePort())
+        SetProxy(FreePort())
         Dim oTexts As List(Of String) = moDlg.Answer()
         oForm.cmdDL.PerformClick()
         Assert.Equal({"The solution could not be installed."}, oTexts)

@@ -17,10 +17,7 @@ Public Class UpdateTests
 
     Public Sub New()
         Directory.CreateDirectory(msDir)
-        Dim oTcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oTcp.Start()
-        Dim iPort As Integer = CType(oTcp.LocalEndpoint, IPEndPoint).Port
-        oTcp.Stop()
+        Dim iPort As Integer = FreePort()
         moListener.Prefixes.Add("http://+:" & iPort & "/")
         moListener.Start()
         Dim oThread As New Thread(AddressOf Serve)
