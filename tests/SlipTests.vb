@@ -30,15 +30,7 @@ Public Class SlipTests
     Private Function StartServer(ByVal sExe As String, ByVal sArgs As String) As Integer
         Dim iPort As Integer = FreePort()
         moProcs.Add(Process.Start(New ProcessStartInfo(sExe, String.Format(sArgs, iPort)) With {.UseShellExecute = False}))
-        For i As Integer = 1 To 100
-            Try
-                Using New Sockets.TcpClient("127.0.0.1", iPort)
-                End Using
-                Exit For
-            Catch
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        WaitListening(iPort)
         Return iPort
     End Function
 

@@ -169,15 +169,7 @@ Public Class StartTests
         Dim iPort As Integer = FreePort()
         Dim sStub As String = Path.Combine(TestProgram.sRoot, "stubs", "WebStub", "bin", "Debug")
         moWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1}", Path.Combine(sStub, "WebStub.exe"), iPort)) With {.UseShellExecute = False})
-        For i As Integer = 1 To 100
-            Try
-                Using New Sockets.TcpClient("127.0.0.1", iPort)
-                End Using
-                Exit For
-            Catch
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        WaitListening(iPort)
         msFiles.Add(Path.Combine(TestProgram.sData, "Param", "Menu.xml"))
         Dim sGroup As String = "GROUP;EasyTM;" & Ini("TMULogin", "player2")
         Ini("TMUCCode", "CODE5678")

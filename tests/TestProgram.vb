@@ -79,17 +79,32 @@ Friend Module TestProgram
         Start()
         Dim iPort As Integer = FreePort()
         StartWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe"), iPort, Path.Combine(sRoot, "stubs", "web"))) With {.UseShellExecute = False})
-        WaitFor(Function()
-                    Try
-                        Using New Net.Sockets.TcpClient("127.0.0.1", iPort)
-                        End Using
-                        Return True
-                    Catch
-                        Return False
-                    End Try
-                End Function)
+        WaitFor(Function() Listening(iPort))
         Toto.goPar("ProxyIP") = "127.0.0.1"
         Toto.goPar("ProxyPort") = iPort
         Toto.InitProxy()
     End Function
+
+    ''' <summary>
+    ''' True when a server answers on the port of 127.0.0.1.
+    ''' </summary>
+    Public Function Listening(ByVal iPort As Integer) As Boolean
+        Try
+            Using New Net.Sockets.TcpClient("127.0.0.1", iPort)
+            End Using
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Waits up to 10 s for a server just started on the port.
+    ''' </summary>
+    Public Sub WaitListening(ByVal iPort As Integer)
+        For i As Integer = 1 To 100
+            If Listening(iPort) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+    End Sub
 End Module

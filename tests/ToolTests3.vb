@@ -33,15 +33,7 @@ Public Class Servers3
         oProc.BeginOutputReadLine()
         oProc.BeginErrorReadLine()
         moProcs.Add(oProc)
-        For i As Integer = 1 To 100
-            Try
-                Using New TcpClient("127.0.0.1", iPort)
-                End Using
-                Return
-            Catch
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        WaitListening(iPort)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
