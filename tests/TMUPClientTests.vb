@@ -136,7 +136,9 @@ Public Class TMUPClientTests
             Zip("m.zip", "deep/Z" & msId & ".Challenge.Gbx", "v" & msId & ".bik", "r" & msId & ".txt") & "|MAP_ZIP|COAST")
         Dim sMaps As String = Path.Combine(msUser, "Tracks", "Challenges", "EasyTM")
         Assert.True(File.Exists(Path.Combine(sMaps, "P" & msId & ".Challenge.Gbx")))
-        Assert.True(File.Exists(Path.Combine(msUser, "Skins", "BAY", "Signs", "s" & msId & ".dds")))
+        ' The game's folders are case-blind: Skins\BAY is the stand-in's Skins/Bay when that exists.
+        Dim sSign As String = Directory.GetFiles(Path.Combine(msUser, "Skins"), "s" & msId & ".dds", SearchOption.AllDirectories).Single()
+        Assert.Equal(Path.Combine(msUser, "Skins", "BAY", "Signs").ToUpper, Path.GetDirectoryName(sSign).ToUpper)
         Assert.True(File.Exists(Path.Combine(sMaps, "Z" & msId & ".Challenge.Gbx")))
         Assert.True(File.Exists(Path.Combine(sMaps, "v" & msId & ".bik")))
         Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(msUser), "*" & msId & ".txt", SearchOption.AllDirectories))
