@@ -114,19 +114,26 @@ Public Class SlipTests
         File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
         File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
         File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
-        Using oMenu As New frmMenu()
-            oMenu.SysIcon.Visible = False
-            ' Edited after start, as frmAlarm does: only the timer that start-up set fires it.
-            Dim dtDue As Date = Now.AddSeconds(5)
-            File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
-                "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
-                Weekday(dtDue, FirstDayOfWeek.Monday), dtDue, sRadio))
-            oMenu.InitRadio(False)
-            Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
-            File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
-            Assert.True(bOpened)
-            Application.OpenForms.OfType(Of frmAlarm).Single().Close()
-        End Using
+        ' Outside UTC: frmAlarm stores the time in UTC.
+        Dim sTZ As String = Environment.GetEnvironmentVariable("TZ")
+        Environment.SetEnvironmentVariable("TZ", "Asia/Kolkata") : TimeZoneInfo.ClearCachedData()
+        Try
+            Using oMenu As New frmMenu()
+                oMenu.SysIcon.Visible = False
+                ' Edited after start, as frmAlarm does: only the timer that start-up set fires it.
+                Dim dtDue As Date = Now.AddSeconds(5)
+                File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
+                    "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
+                    Weekday(dtDue, FirstDayOfWeek.Monday), dtDue.ToUniversalTime, sRadio))
+                oMenu.InitRadio(False)
+                Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
+                File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
+                Assert.True(bOpened)
+                Application.OpenForms.OfType(Of frmAlarm).Single().Close()
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("TZ", sTZ) : TimeZoneInfo.ClearCachedData()
+        End Try
     End Sub
 
     <Fact>

@@ -123,10 +123,16 @@ Public Class TMUPClientTests
     Public Sub MatchPlaylistIsRewritten()
         File.WriteAllText(Path.Combine(msWeb, msId & ".txt"), "<playlist><challenge><file>Campaigns\Race\A\B.Challenge.Gbx</file></challenge>" &
             "<challenge><file>Challenges\X\Y.Challenge.Gbx</file></challenge><challenge><file>Other\Z.Gbx</file></challenge></playlist>")
-        Run(New FakeDisplay, msId & ".txt|MATCH|BAY")
+        ' Each path takes its own folder: maps under Challenges, campaign tracks under Campaigns.
+        Toto.goPar("FolderMap") = "MyTracks" : Toto.goPar("FolderCamp") = "MyCamps"
+        Try
+            Run(New FakeDisplay, msId & ".txt|MATCH|BAY")
+        Finally
+            Toto.goPar("FolderMap") = "EasyTM" : Toto.goPar("FolderCamp") = "EasyTM"
+        End Try
         Dim sMatch As String = File.ReadAllText(Path.Combine(msUser, "Tracks", "MatchSettings", msId & ".txt"))
-        Assert.Contains("<file>Campaigns\Downloaded\EasyTM\A\B.Challenge.Gbx</file>", sMatch)
-        Assert.Contains("<file>Challenges\EasyTM\Y.Challenge.Gbx</file>", sMatch)
+        Assert.Contains("<file>Campaigns\Downloaded\MyCamps\A\B.Challenge.Gbx</file>", sMatch)
+        Assert.Contains("<file>Challenges\MyTracks\Y.Challenge.Gbx</file>", sMatch)
         Assert.Contains("<file>Other\Z.Gbx</file>", sMatch)
     End Sub
 

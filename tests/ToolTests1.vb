@@ -97,11 +97,16 @@ Public Class ToolTests1
             oForm.txtHTTPPath.Text = "http://maps.example/"
             oForm.txtMapPath.Text = "Mine"
             oForm.chkMusic.Checked = True
-            oForm.txtName.Text = "Stub"
+            oForm.txtName.Text = "Stb"
             oForm.cboType.SelectedIndex = 0
             oForm.txtLocation.Text = "/bin/true"
             oForm.txtParam.Text = "-v"
             Click(oForm.cmdAdd)
+            ' Renamed: selecting the entry loads its parameters, which the edit keeps.
+            oForm.txtParam.Text = ""
+            oForm.lstMenu.Items(0).Selected = True
+            oForm.txtName.Text = "Stub"
+            Click(oForm.cmdEdit)
             oForm.txtSearchEngine.Text = "Stub"
             oForm.txtURLTitle.Text = "http://s.example/t?{0}"
             oForm.txtURLFull.Text = "http://s.example/f?{0}"

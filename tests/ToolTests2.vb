@@ -222,7 +222,8 @@ Public Class ToolTests2
     <Fact>
     Public Sub ZipPackInstallerUnpacksAnalysesAndInstalls()
         Dim abySkin As Byte() = File.ReadAllBytes(WriteZip(Path.Combine(msDir, "s.zip"), "Diffuse.dds", Bytes("i")))
-        Dim sZip As String = WriteZip(Path.Combine(msDir, "pack.zip"), "Challenges/" & msId & ".Challenge.Gbx", MapBytes("Bay", "bob", 1, 1),
+        ' With its folder entries, as zip -r writes them.
+        Dim sZip As String = WriteZip(Path.Combine(msDir, "pack.zip"), "Challenges/", New Byte() {}, "Challenges/" & msId & ".Challenge.Gbx", MapBytes("Bay", "bob", 1, 1),
             "Vehicles/BayCar/" & msId & ".zip", abySkin)
         Using oForm As New frmInstaller("PACKINSTALL")
             oForm.Show()

@@ -730,8 +730,8 @@ Public Class frmMenu
         For Each oXml In oDb.ReadAll(IO.Path.Combine(goPar.Param("DataPath"), "Param\Alarm.xml"))
             If CDbl(oXml.SelectSingleNode("day").InnerText) = Weekday(Now, FirstDayOfWeek.Monday) And _
                CStr(oXml.SelectSingleNode("active").InnerText) = "X" Then
-                ' The time text is parsed with the current culture and placed on today's date.
-                dtRadio = Today.Add(Date.Parse(oXml.SelectSingleNode("time").InnerText).TimeOfDay)
+                ' The time text is UTC, as frmAlarm stores it; its local time is placed on today's date.
+                dtRadio = Today.Add(Date.Parse(oXml.SelectSingleNode("time").InnerText).ToLocalTime.TimeOfDay)
 
                 If DateTime.Compare(DateTime.Now, dtRadio) < 0 And _
                    DateTime.Compare(dtRadio, mdtNextRadioDt) < 0 Then

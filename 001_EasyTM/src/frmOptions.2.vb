@@ -375,6 +375,7 @@ Partial Public Class frmOptions
                 ' selects index 2.
                 cboType.SelectedIndex = CInt(.SubItems(3).Text) - 1
                 txtLocation.Text = .SubItems(2).Text
+                txtParam.Text = .SubItems(4).Text
             End With
         Else
             cmdEdit.Enabled = False

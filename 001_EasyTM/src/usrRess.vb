@@ -527,15 +527,15 @@ Public Class usrRess
         End Try
         Dim oZip As New ZipFile(sPack), oEntry As ZipEntry, oStream As System.IO.Stream
         For Each oEntry In oZip
-            ' Entries whose path resolves outside the temp folder are skipped, here and when
-            ' listing.
-            If Not PIsInZipPath(oEntry.Name) Then Continue For
+            ' Folder entries and entries whose path resolves outside the temp folder are skipped,
+            ' here and when listing.
+            If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
             oStream = oZip.GetInputStream(oEntry)
             Call Tools.PExtract(oStream, System.IO.Path.Combine(msZipPath, oEntry.Name))
         Next
 
         For Each oEntry In oZip
-            If Not PIsInZipPath(oEntry.Name) Then Continue For
+            If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
             Call DisplayFile(System.IO.Path.Combine(msZipPath, oEntry.Name))
         Next
 

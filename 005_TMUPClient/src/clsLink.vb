@@ -283,18 +283,18 @@ Friend Class clsLink
 
 
                 ' sArray comes from the original path. "Campaigns\Race\A\B.Challenge.Gbx" becomes
-                ' "Campaigns\Downloaded\<FolderMap>\A\B.Challenge.Gbx". The path is lowercased
+                ' "Campaigns\Downloaded\<FolderCamp>\A\B.Challenge.Gbx". The path is lowercased
                 ' only for the match, so the written path keeps its case.
                 If sFile.ToLower Like "campaigns\*" Then
 
-                    sFile = "Campaigns\Downloaded\" & sUserFile("MAP", "") & "\" & sArray(sArray.Length - 2) & "\" & sArray(sArray.Length - 1)
+                    sFile = "Campaigns\Downloaded\" & sUserFile("CAMP", "") & "\" & sArray(sArray.Length - 2) & "\" & sArray(sArray.Length - 1)
                 End If
 
                 ' This test runs on the already rewritten path, which starts with "Campaigns", so
                 ' no entry is rewritten twice. "Challenges\X\Y.gbx" becomes
-                ' "Challenges\<FolderCamp>\Y.gbx".
+                ' "Challenges\<FolderMap>\Y.gbx".
                 If sFile.ToLower Like "challenges\*" Then
-                    sFile = "Challenges\" & sUserFile("CAMP", "") & "\" & sArray(sArray.Length - 1)
+                    sFile = "Challenges\" & sUserFile("MAP", "") & "\" & sArray(sArray.Length - 1)
                 End If
                 oXml.SelectSingleNode("file").InnerText = sFile
 
