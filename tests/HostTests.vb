@@ -76,8 +76,20 @@ Public Class HostTests
     Public Sub SplashShowsCount()
         moWeb = StartWeb()
         Using oSplash As New frmSplash(False)
+            oSplash.Show()
             Assert.True(WaitFor(Function() oSplash.lnkDL.Text.Trim <> ""))
             Assert.Matches("^ \d+ users !$", oSplash.lnkDL.Text)
+            ' The count is drawn inside its label, in the label's colour.
+            Using oImage As New Drawing.Bitmap(oSplash.lnkDL.Width, oSplash.lnkDL.Height)
+                oSplash.lnkDL.DrawToBitmap(oImage, New Drawing.Rectangle(0, 0, oImage.Width, oImage.Height))
+                Dim iDrawn As Integer = 0
+                For x As Integer = 0 To oImage.Width - 1
+                    For y As Integer = 0 To oImage.Height - 1
+                        If oImage.GetPixel(x, y).ToArgb = oSplash.lnkDL.ForeColor.ToArgb Then iDrawn += 1
+                    Next
+                Next
+                Assert.True(iDrawn > 20)
+            End Using
         End Using
     End Sub
 
@@ -134,27 +146,56 @@ Public Class HostTests
         Assert.Equal(New String() {"MyTool.exe -x", "TeamSpeak.exe ts.example:8767?nickname=EasyTM?loginname=?password=?channel=Trackmania"}, File.ReadAllLines(sLog).OrderBy(Function(s) s).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' Typed into the tray menu's box with xdotool: a click clears it and Return searches. The
+    ''' search engine's address is a program named after the word, so the search starts it.
+    ''' </summary>
     <Fact>
     Public Sub WikiSearchModeChosenAndSearched()
-        Using oMenu As frmMenu = NewMenu()
-            oMenu.mnuWikiChkFull.PerformClick()
-            Assert.Equal("2", Toto.goPar("WikiSearch"))
-            Assert.False(oMenu.mnuWikiChkTitle.Checked)
-            oMenu.txtToolWiki.Text = "Stadium"
-            Handler(oMenu, "txtToolWiki_Type", New KeyPressEventArgs(ChrW(Keys.Return)))
-            Assert.NotEqual("Stadium", oMenu.txtToolWiki.Text)
-        End Using
+        Dim sSearch As String = Path.Combine(TestProgram.sData, "Param", "Search.xml")
+        Dim sOld As String = File.ReadAllText(sSearch)
+        File.WriteAllText(sSearch, String.Format("<metasearch><searchengine id=""S""><name>S</name><searchtitle /><searchfulltext>{0}</searchfulltext><autoaddtm>0</autoaddtm><active>1</active></searchengine></metasearch>", Path.Combine(msTools, "{0}.exe")))
+        Tool("Stadium.exe")
+        File.Delete(Path.Combine(msTools, "started.log"))
+        Try
+            Using oMenu As frmMenu = NewMenu()
+                oMenu.mnuWikiChkFull.PerformClick()
+                Assert.Equal("2", Toto.goPar("WikiSearch"))
+                Assert.False(oMenu.mnuWikiChkTitle.Checked)
+                oMenu.SysMenu.Show(New Drawing.Point(50, 50))
+                Dim oBox As Drawing.Point = oMenu.txtToolWiki.TextBox.PointToScreen(New Drawing.Point(10, 5))
+                Process.Start("sh", String.Format("-c ""xdotool mousemove {0} {1} click 1 sleep 0.5 type Stadium; xdotool key Return""", oBox.X, oBox.Y))
+                Assert.True(RunLoop(Function() File.Exists(Path.Combine(msTools, "started.log"))))
+                oMenu.SysMenu.Close()
+            End Using
+            Assert.Equal("Stadium.exe ", File.ReadAllText(Path.Combine(msTools, "started.log")).TrimEnd(vbCr, vbLf))
+        Finally
+            File.WriteAllText(sSearch, sOld)
+            clsWiki.LoadSearch()
+        End Try
     End Sub
 
     <Fact>
-    Public Sub UpdateListShown()
+    Public Sub UpdateListShownSetupStartedAndProgramEnded()
+        Dim sStarted As String = Path.Combine(Path.GetTempPath(), "started.log")
+        File.Delete(sStarted)
         Using oMenu As frmMenu = NewMenu()
             Registry.LocalMachine.CreateSubKey("SOFTWARE\Nadeo\TmTools\EasyTM").SetValue("Version", "1.0.0")
             Handler(oMenu, "mnuAboutCheck_Click")
             Dim oList As Form = Application.OpenForms.Cast(Of Form).First(Function(o) o.Name = "frmList")
             Dim oRow As ListViewItem = DirectCast(oList.Controls.Find("ListProg", True)(0), ListView).Items(0)
             Assert.Equal({"EasyTM", "update"}, {oRow.Text, oRow.SubItems(3).Text})
-            oList.Close()
+            ' Once the setup runs, Application.Exit ends EasyTM's message loop (40 s at most here).
+            ' Cross-thread calls checked, as after a shoot (frmShooter.ProcExit) in the same session.
+            Dim bCheck As Boolean = Control.CheckForIllegalCrossThreadCalls
+            Control.CheckForIllegalCrossThreadCalls = True
+            DirectCast(oList.Controls.Find("cmdDownload", True)(0), Button).PerformClick()
+            Dim bEnded As Boolean = RunLoop(Function() False)
+            Control.CheckForIllegalCrossThreadCalls = bCheck
+            Assert.True(bEnded)
+            Assert.True(oList.IsDisposed)
+            Assert.True(WaitFor(Function() File.Exists(sStarted)))
+            Assert.StartsWith("EasyUpdate_Setup.exe", File.ReadAllText(sStarted))
         End Using
     End Sub
 

@@ -12,6 +12,7 @@ Public Class SlipTests
     Private ReadOnly moProcs As New List(Of Process)
     Private ReadOnly moProxy As IWebProxy = WebRequest.DefaultWebProxy
     Private WithEvents moTimer As New Timer With {.Interval = 20000, .Enabled = True}
+    Private miBoxes As Integer
 
     ''' <summary>
     ''' Closes the open message boxes, on their own threads. The timer calls it after 20 s, so that
@@ -19,7 +20,7 @@ Public Class SlipTests
     ''' </summary>
     Private Function CloseBoxes() As Boolean
         For Each oForm As Form In New ArrayList(Application.OpenForms)
-            If oForm.GetType.Name.Contains("MessageBox") Then oForm.BeginInvoke(New MethodInvoker(AddressOf oForm.Close)) : CloseBoxes = True
+            If oForm.GetType.Name.Contains("MessageBox") Then oForm.BeginInvoke(New MethodInvoker(AddressOf oForm.Close)) : CloseBoxes = True : miBoxes += 1
         Next
     End Function
 
@@ -68,21 +69,26 @@ Public Class SlipTests
     End Sub
 
     <Fact>
-    Public Sub VideoShotAndRenamed()
+    Public Sub VideosShotOneAfterTheOtherAndRenamed()
         TestProgram.Start("TMN")
         Dim sGame As String = Toto.goGames("TMN").PathGame
-        Dim sReplay As String = Path.Combine(TestProgram.sGames, "Shot.Replay.Gbx")
-        File.WriteAllText(sReplay, "replay")
-        File.Delete(Path.Combine(sGame, "Shot.avi"))
+        moTimer.Interval = 500
         Using oForm As New frmShooter(Toto.goGames("TMN"))
-            oForm.lstRep.Items.Add(New clsGenItem(sReplay, "Shot.Replay.Gbx"))
-            oForm.lstRep.SelectedIndex = 0
+            oForm.Show()
             oForm.chkRename.Checked = True
-            Handler(oForm, "cmdShoot_Click")
-            Assert.True(WaitFor(Function() File.Exists(Path.Combine(sGame, "Shot.avi"))))
-            Assert.True(WaitFor(AddressOf CloseBoxes))
+            For Each sName As String In New String() {"Shot", "Shot2"}
+                Dim sReplay As String = Path.Combine(TestProgram.sGames, sName & ".Replay.Gbx")
+                File.WriteAllText(sReplay, sName)
+                File.Delete(Path.Combine(sGame, sName & ".avi"))
+                oForm.lstRep.Items.Add(New clsGenItem(sReplay, sName & ".Replay.Gbx"))
+                oForm.lstRep.SelectedIndex = 0
+                Dim iBoxes As Integer = miBoxes
+                Handler(oForm, "cmdShoot_Click")
+                ' Each shoot ends with its message, closed by the timer.
+                Assert.True(WaitFor(Function() miBoxes > iBoxes))
+                Assert.Equal(sName, File.ReadAllText(Path.Combine(sGame, sName & ".avi")))
+            Next
         End Using
-        Assert.Equal("replay", File.ReadAllText(Path.Combine(sGame, "Shot.avi")))
     End Sub
 
     <Fact>

@@ -153,13 +153,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub QuitSavesParameters()
-        Using oMenu As frmMenu = NewMenu()
+    Public Sub QuitSavesParametersAndLeavesNoMenuToFinalize()
+        Dim oMenu As frmMenu = NewMenu()
+        Using oMenu
             oMenu.mnuWikiChkFull.PerformClick()
             ' Without its icon the handler stops after the save, before End ends the test run.
             oMenu.SysIcon = Nothing
             Assert.Throws(Of TargetInvocationException)(Sub() Handler(oMenu, "mnuQuit_Click", Nothing))
         End Using
+        ' The closed form has disposed its menu and search box: End runs no finalizer of theirs.
+        Assert.True(oMenu.SysMenu.IsDisposed And oMenu.txtToolWiki.IsDisposed)
         Toto.InitParams(Application.StartupPath, TestProgram.sData)
         Assert.Equal("2", Toto.goPar("WikiSearch"))
     End Sub

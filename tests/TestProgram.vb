@@ -86,6 +86,21 @@ Friend Module TestProgram
     End Function
 
     ''' <summary>
+    ''' Runs the message loop as the program does (Application.Run) until fDone or until
+    ''' Application.Exit ends it; False when 40 s passed first.
+    ''' </summary>
+    Public Function RunLoop(ByVal fDone As Func(Of Boolean)) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(40)
+        Using oTimer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler oTimer.Tick, Sub()
+                                        If fDone() Or Now > dtEnd Then oTimer.Stop() : Application.ExitThread()
+                                    End Sub
+            Application.Run()
+        End Using
+        Return Now <= dtEnd
+    End Function
+
+    ''' <summary>
     ''' True when a server answers on the port of 127.0.0.1.
     ''' </summary>
     Public Function Listening(ByVal iPort As Integer) As Boolean

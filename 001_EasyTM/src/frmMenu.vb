@@ -23,6 +23,14 @@ Public Class frmMenu
 
         'Cet appel est requis par le Concepteur Windows Form.
         InitializeComponent()
+        ' Under Mono a click into the box is raised by its text box only, and Return typed in it goes
+        ' first to the menu, then to the text box, which both take it as a click of the box.
+        AddHandler txtToolWiki.TextBox.Click, AddressOf txtToolWiki_Click
+        AddHandler txtToolWiki.TextBox.PreviewKeyDown, AddressOf SysMenu_PreviewKeyDown
+        ' Mono's NotifyIcon(container) and ContextMenuStrip(container) do not join the container, so
+        ' the form's Dispose would leave them to their finalizers, which fail at the program's end.
+        components.Add(SysIcon)
+        components.Add(SysMenu)
 
         'Ajoutez une initialisation quelconque après l'appel InitializeComponent()
         InitAll()
@@ -1040,6 +1048,11 @@ Public Class frmMenu
             e.KeyChar = ChrW(Keys.None)
             txtToolWiki.Text = moTrad.Trad("TXT_WIKI")
         End If
+    End Sub
+
+    Private Sub SysMenu_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles SysMenu.PreviewKeyDown
+        ' Return typed in the box goes to the box (txtToolWiki_Type), not to the menu as a click.
+        If e.KeyCode = Keys.Return And txtToolWiki.Focused Then e.IsInputKey = True
     End Sub
 
     Private Sub txtToolWiki_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtToolWiki.Click

@@ -140,6 +140,8 @@ Public Class frmShooter
 
                 oShooter.EnableRaisingEvents = True
                 oShooter = Process.Start(oProcInfo)
+                ' ProcExit runs on the form's thread, which its message box and button need.
+                oShooter.SynchronizingObject = Me
                 oShooter.EnableRaisingEvents = True
 
                 lstRep.Items.Remove(lstRep.SelectedItem)

@@ -57,7 +57,7 @@ Partial Class frmSplash
         Me.lnkDL.Size = New System.Drawing.Size(123, 19)
         Me.lnkDL.TabIndex = 2
         Me.lnkDL.Text = "DL"
-        Me.lnkDL.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkDL.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'frmSplash
         '

@@ -16,11 +16,15 @@ namespace EasyUpdateDll {
         private volatile bool stopped;
         private string dlPath;
         private string dlUrl;
+        private SynchronizationContext caller;
 
         public void start(string path, string url) {
             dlPath = path;
             dlUrl = url;
             stopped = false;
+            // end_dl is raised on the thread that called start (the window's), so that its
+            // handler can end the program.
+            caller = SynchronizationContext.Current ?? new SynchronizationContext();
             Thread t = new Thread(new ThreadStart(run));
             t.IsBackground = true;
             t.Start();
@@ -46,7 +50,7 @@ namespace EasyUpdateDll {
                 }
                 if (stopped) return;
                 output.Close();
-                if (end_dl != null) end_dl(pos);
+                if (end_dl != null) caller.Post(delegate { end_dl(pos); }, null);
             }
         }
     }
