@@ -999,12 +999,14 @@ Public Class frmMenu
     ''' <summary>
     ''' Parameters are saved first, including the search mode set through mnuWikiChk. The icon is
     ''' hidden before End because End stops the process without normal form cleanup, which can leave
-    ''' a dead icon in the tray.
+    ''' a dead icon in the tray. The form is disposed with its menu, whose search box would otherwise
+    ''' be finalized by End and fail.
     ''' </summary>
     Private Sub mnuQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuQuit.Click
         goPar.SaveParams()
         SysIcon.Visible = False
         Me.Close()
+        Me.Dispose()
         End
     End Sub
 
