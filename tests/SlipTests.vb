@@ -15,17 +15,13 @@ Public Class SlipTests
     Private miBoxes As Integer
 
     ''' <summary>
-    ''' Closes the open message boxes, on their own threads. The timer calls it after 20 s, so that
-    ''' a failing job fails its test instead of blocking the run.
+    ''' Closes the open message boxes, on their own threads, and counts them. The timer calls it
+    ''' after 20 s, so that a failing job fails its test instead of blocking the run.
     ''' </summary>
-    Private Function CloseBoxes() As Boolean
+    Private Sub CloseBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles moTimer.Tick
         For Each oForm As Form In New ArrayList(Application.OpenForms)
-            If oForm.GetType.Name.Contains("MessageBox") Then oForm.BeginInvoke(New MethodInvoker(AddressOf oForm.Close)) : CloseBoxes = True : miBoxes += 1
+            If oForm.GetType.Name.Contains("MessageBox") Then oForm.BeginInvoke(New MethodInvoker(AddressOf oForm.Close)) : miBoxes += 1
         Next
-    End Function
-
-    Private Sub moTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles moTimer.Tick
-        CloseBoxes()
     End Sub
 
     Private Function StartServer(ByVal sExe As String, ByVal sArgs As String) As Integer
