@@ -119,8 +119,11 @@ Public Class ToolTests2
     <Fact>
     Public Sub MapCheckerShowsDroppedMapAndGrabsDependencyFromCache()
         Dim sPanel As String = "Skins\Any\Advertisement\" & msId & ".dds"
-        Dim sMap As String = WriteMap(Path.Combine(msDir, "c.Challenge.Gbx"), "Bay", "bob", sPanel, "Skins\Any\" & msId & ".dds")
+        ' A sign outside an environment folder: its type is found, its environment is the map's.
+        Dim sSign As String = "Skins\Signs\" & msId & ".dds"
+        Dim sMap As String = WriteMap(Path.Combine(msDir, "c.Challenge.Gbx"), "Bay", "bob", sPanel, "Skins\Any\" & msId & ".dds", sSign)
         File.WriteAllText(Path.Combine(moGame.PathCache, "77_" & HttpUtility.UrlEncode(sPanel)), "img")
+        File.WriteAllText(Path.Combine(moGame.PathCache, "78_" & HttpUtility.UrlEncode(sSign)), "sign")
         Using oForm As New frmChecker
             oForm.Show()
             DropOn(oForm, sMap)
@@ -131,12 +134,14 @@ Public Class ToolTests2
             Dim oItem As ListViewItem = Row(oForm.lstDep, sPanel)
             Assert.Equal("In the cache", oItem.SubItems(1).Text)
             oItem.Selected = True
+            Row(oForm.lstDep, sSign).Selected = True
             Assert.True(oForm.cmdGrabCache.Enabled)
             oForm.cmdGrabCache.PerformClick()
             Assert.Equal("In the folder", oItem.SubItems(1).Text)
         End Using
         Assert.Equal("img", File.ReadAllText(Path.Combine(moGame.PathUser, sPanel)))
         Assert.Contains("Map'O'Checker", LogFiles("PANEL"))
+        Assert.Equal("sign", File.ReadAllText(moGame.TypeGet("SIGN").Path(moGame, "BAY", "", msId & ".dds")))
     End Sub
 
     <Fact>

@@ -116,6 +116,9 @@ Public Class frmChecker
     Private Sub DisplayDependencies(Optional ByVal bTMU As Boolean = False)
         Dim oCurGame As TMGame = Nothing
 
+        ' Cleared first, so the previous map's dependencies never stay shown for this one.
+        lstDep.Items.Clear()
+
         Try
             If bTMU Or moMap.bIsTMU Then
                 oCurGame = CType(goGames("TMU"), TMGame)
@@ -126,10 +129,6 @@ Public Class frmChecker
             ' Without a matching game, presence cannot be checked, so nothing is listed.
             Exit Sub
         End Try
-
-        ' The list is cleared only after the game resolves. If it doesn't, the previous map's list
-        ' stays shown.
-        lstDep.Items.Clear()
 
         For Each de As clsDep In moMap.Deps
             Dim oItem As ListViewItem
@@ -226,7 +225,8 @@ Public Class frmChecker
                     If oRes.FoundEnv Then
                         sEnv = oRes.EnvShortList(0)
                     Else
-                        sEnv = TMUP.Tools.GetGameFromEnv(moMap.sEnv.ToUpper, 0)
+                        ' The map's own environment, which also gives its game.
+                        sEnv = moMap.sEnv.ToUpper
                     End If
 
                     If PInstall(oCurRes.GetCacheFileName(oCurGame), sTarget, oRes.TypeShortList(0), sEnv) Then
