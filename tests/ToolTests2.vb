@@ -332,6 +332,28 @@ Public Class ToolTests2
         Assert.Contains(Path.Combine(sNew, "m1.Challenge.Gbx"), LogFiles("MAP"))
     End Sub
 
+    <Fact>
+    Public Sub MapFilterKeepsTracksWithLongerNamesApartAndReportsAMissingSource()
+        Dim sSrc As String = Path.Combine(msDir, "src")
+        WriteMap(Path.Combine(sSrc, "a1.Challenge.Gbx"), "Bay", "bob")
+        WriteMap(Path.Combine(sSrc, "a10.Challenge.Gbx"), "Bay", "ann")
+        Using oForm As New frmMapFilter
+            oForm.Show()
+            oForm.txtSource.Text = sSrc
+            oForm.txtDest.Text = Path.Combine(msDir, "dst")
+            oForm.txtSub.Text = "{AUTHOR}"
+            oForm.chkMove.Checked = False
+            oForm.cmdTri.PerformClick()
+            Assert.Equal("2 track(s) sorted, 0 failed.", moSeen.Last)
+            oForm.txtSource.Text = Path.Combine(msDir, "none")
+            oForm.cmdTri.PerformClick()
+            Assert.Equal("0 track(s) sorted, 1 failed.", moSeen.Last)
+            Assert.Equal(Cursors.Default, oForm.Cursor)
+        End Using
+        Assert.Equal(New String() {"a1.Challenge.Gbx"}, Directory.GetFiles(Path.Combine(msDir, "dst", "bob")).Select(Function(s) Path.GetFileName(s)).ToArray)
+        Assert.True(File.Exists(Path.Combine(msDir, "dst", "ann", "a10.Challenge.Gbx")))
+    End Sub
+
     ' ---- rules these jobs rest on ----
 
     <Fact>

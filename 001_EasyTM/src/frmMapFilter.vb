@@ -106,7 +106,13 @@ Public Class frmMapFilter
         miFileOK = 0
         miFileKO = 0
         ' If txtSub is a rooted path, Path.Combine ignores the destination folder.
-        PSortFolder(txtSource.Text, Path.Combine(txtDest.Text, txtSub.Text), chkRecurs.Checked, chkMove.Checked)
+        Try
+            PSortFolder(txtSource.Text, Path.Combine(txtDest.Text, txtSub.Text), chkRecurs.Checked, chkMove.Checked)
+        Catch ex As Exception
+            ' A missing or unreadable source folder counts as one failure.
+            MsgBox(moTrad.Trad("ERR_FILTER", txtSource.Text), MsgBoxStyle.Critical)
+            miFileKO += 1
+        End Try
 
         ' The pattern is saved even when some files failed.
         Toto.goPar.Param("MapFilter") = txtSub.Text
@@ -178,11 +184,11 @@ Public Class frmMapFilter
 
         Try
             ' Strips both extensions, so "A1.Challenge.Gbx" gives "A1". The search below then
-            ' picks up the track and every file starting with that name, such as replays and
-            ' images.
+            ' picks up the track and every file named "A1." and an extension, such as replays and
+            ' images, but not the files of a track "A10".
             sName = Path.GetFileNameWithoutExtension(Path.GetFileNameWithoutExtension(sFile))
             oList = New ArrayList
-            For Each sRes In Directory.GetFiles(Path.GetDirectoryName(sFile), sName & "*")
+            For Each sRes In Directory.GetFiles(Path.GetDirectoryName(sFile), sName & ".*")
                 Try
                     ' Copy with overwrite and then delete acts as a move that replaces existing
                     ' targets. The source is deleted only after its copy succeeded, and the log is
