@@ -305,6 +305,28 @@ Public Class ToolTests2
     End Sub
 
     <Fact>
+    Public Sub TmupManagerListIsEmptiedWhenTheGameChanges()
+        TestProgram.Start("TMU")
+        Dim oTms As TMGame = CType(Toto.goGames("TMS"), TMGame), oTmu As TMGame = CType(Toto.goGames("TMU"), TMGame)
+        ' The same map installed in both games: one log key in each game's log.
+        Dim sTms As String = WriteMap(Path.Combine(oTms.PathUser, "Tracks", "Challenges", "EasyTM", msId & ".Challenge.Gbx"), "Bay", "bob")
+        Dim sTmu As String = WriteMap(Path.Combine(oTmu.PathUser, "Tracks", "Challenges", "EasyTM", msId & ".Challenge.Gbx"), "Bay", "bob")
+        Tools.LogEntry("MAP", "BAY", sTms, "File Installer")
+        Tools.LogEntry("MAP", "BAY", sTmu, "File Installer", 1)
+        Using oForm As New frmUninstall
+            oForm.Show()
+            oForm.ctrlGame.Selected = oTms
+            oForm.tvwTypes.SelectedNode = oForm.tvwTypes.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(o) CStr(o.Tag) = "MAP")
+            Row(oForm.lstRess, sTms, 5).Selected = True
+            CallPrivate(oForm, "lstRess_Sel", oForm.lstRess, EventArgs.Empty)
+            oForm.ctrlGame.Selected = oTmu
+            oForm.mnuRessUninst.PerformClick()
+        End Using
+        Assert.True(File.Exists(sTms))
+        Assert.Contains(sTmu, File.ReadAllText(Path.Combine(TestProgram.sData, "Log", "TMU", "MAP.xml")))
+    End Sub
+
+    <Fact>
     Public Sub MapFilterSortsTracksIntoPatternFolders()
         Dim sSrc As String = Path.Combine(msDir, "src")
         Dim sMap As String = WriteMap(Path.Combine(sSrc, "sub", "m1.Challenge.Gbx"), "Bay", "bob")

@@ -87,6 +87,9 @@ Public Class frmUninstall
         Dim objNode As TreeNode
 
         tvwTypes.Nodes.Clear()
+        ' The rows belong to the previous game's log, so they go with its types.
+        lstRess.Items.Clear()
+        lstRess_Sel(Nothing, Nothing)
 
         objNode = NewCateg("MAP")
         NewType(oGame, "MAP", objNode.Nodes)
@@ -284,11 +287,13 @@ Public Class frmUninstall
         Dim lstSub As ListViewItem
 
         oDb.InitWrite(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
-        ' Delete failures are ignored, and the log entry and row are removed anyway.
+        ' A file that cannot be deleted keeps its log entry and row. A failing ".loc" delete is
+        ' ignored.
         For Each lstSub In lstRess.SelectedItems
             Try
                 IO.File.Delete(lstSub.SubItems(5).Text)
             Catch ex As Exception
+                Continue For
             End Try
             Try
                 IO.File.Delete(lstSub.SubItems(5).Text & ".loc")
