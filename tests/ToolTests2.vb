@@ -478,6 +478,12 @@ Public Class ToolTests2
             Assert.Equal("b.zip", oEnvir.GetModName)
             oEnvir.PPurge()
             Assert.Equal(New String() {"o.dds"}, Directory.GetFiles(sImage).Select(Function(s) Path.GetFileName(s)).ToArray)
+            ' The stand-in has no mood folders, so this extraction stops after overwriting o.dds.
+            WriteZip(Path.Combine(sMods, "c.zip"), "Image/o.dds", Bytes("c"), "Moods/Day/c.dds", Bytes("c"))
+            Assert.ThrowsAny(Of IOException)(Sub() oEnvir.PMod("c.zip"))
+            oEnvir.PRestore()
+            Assert.Equal("orig", File.ReadAllText(Path.Combine(sImage, "o.dds")))
+            oEnvir.PPurge()
         Finally
             Array.ForEach(Directory.GetFiles(sMods), AddressOf File.Delete)
             Array.ForEach(Directory.GetFiles(sImage), AddressOf File.Delete)

@@ -73,7 +73,8 @@ Public Class clsEnvir
     End Function
     ''' <summary>
     ''' The restore comes first so the new mod lands on original files and not on top of the
-    ''' previous mod. The marker is written only after PExtract returns.
+    ''' previous mod. The marker is written even when PExtract stops part way, so that PRestore
+    ''' can still put back the live files it already overwrote.
     ''' </summary>
     Public Sub PMod(ByVal sZip As String)
         PRestore()
@@ -81,11 +82,13 @@ Public Class clsEnvir
         RaiseEvent eMsg("MSG_INSTALL", msName, sZip)
         ' Path.Combine returns sZip unchanged when it is absolute, so a full path from ListMods
         ' works as well as a bare file name.
-        PExtract(Path.Combine(sDirMod, sZip))
-
-        Dim MyFile As StreamWriter = New StreamWriter(Path.Combine(sDirBackup, "ActiveMod.txt"))
-        MyFile.WriteLine(sZip)
-        MyFile.Close()
+        Try
+            PExtract(Path.Combine(sDirMod, sZip))
+        Finally
+            Dim MyFile As StreamWriter = New StreamWriter(Path.Combine(sDirBackup, "ActiveMod.txt"))
+            MyFile.WriteLine(sZip)
+            MyFile.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Every live file is deleted before the backup is copied back. Files a mod added that were not
@@ -189,54 +192,60 @@ Public Class clsEnvir
 
         Dim oZipInputStream As New ZipInputStream(File.OpenRead(sFile))
         Dim oZipEntry As ZipEntry
-        oZipEntry = oZipInputStream.GetNextEntry()
-        While Not (oZipEntry Is Nothing)
-            ' Lower-casing lets the lower-case patterns below match however the archive
-            ' capitalises folder names.
-            Dim sCleanFileName As String = LCase(ZipEntry.CleanName(oZipEntry.ToString))
-            Dim sName As String = Path.GetFileName(oZipEntry.ToString())
-            ' Ignore directories
-            If sName <> String.Empty Then
-                Dim oFileStream As FileStream = Nothing
-                ' Image directory
-                If sCleanFileName Like "*image/*" Then
-                    ' File.Create overwrites an existing file of the same name.
-                    oFileStream = File.Create(Path.Combine(sDirEnvImage, sName)) : GoTo Copie
-                End If
-                If sCleanFileName Like "*moods/sunrise/*" Then
-                    oFileStream = File.Create(Path.Combine(sDirEnvMoods("Sunrise"), sName)) : GoTo Copie
-                End If
-                If sCleanFileName Like "*moods/day/*" Then
-                    oFileStream = File.Create(Path.Combine(sDirEnvMoods("Day"), sName)) : GoTo Copie
-                End If
-                If sCleanFileName Like "*moods/sunset/*" Then
-                    oFileStream = File.Create(Path.Combine(sDirEnvMoods("Sunset"), sName)) : GoTo Copie
-                End If
-                If sCleanFileName Like "*moods/night/*" Then
-                    oFileStream = File.Create(Path.Combine(sDirEnvMoods("Night"), sName)) : GoTo Copie
-                End If
-                If sCleanFileName Like "*sound/*" Then
-                    oFileStream = File.Create(Path.Combine(sDirEnvAudio, sName)) : GoTo Copie
-                End If
+        Try
+            oZipEntry = oZipInputStream.GetNextEntry()
+            While Not (oZipEntry Is Nothing)
+                ' Lower-casing lets the lower-case patterns below match however the archive
+                ' capitalises folder names.
+                Dim sCleanFileName As String = LCase(ZipEntry.CleanName(oZipEntry.ToString))
+                Dim sName As String = Path.GetFileName(oZipEntry.ToString())
+                ' Ignore directories
+                If sName <> String.Empty Then
+                    Dim oFileStream As FileStream = Nothing
+                    ' Image directory
+                    If sCleanFileName Like "*image/*" Then
+                        ' File.Create overwrites an existing file of the same name.
+                        oFileStream = File.Create(Path.Combine(sDirEnvImage, sName)) : GoTo Copie
+                    End If
+                    If sCleanFileName Like "*moods/sunrise/*" Then
+                        oFileStream = File.Create(Path.Combine(sDirEnvMoods("Sunrise"), sName)) : GoTo Copie
+                    End If
+                    If sCleanFileName Like "*moods/day/*" Then
+                        oFileStream = File.Create(Path.Combine(sDirEnvMoods("Day"), sName)) : GoTo Copie
+                    End If
+                    If sCleanFileName Like "*moods/sunset/*" Then
+                        oFileStream = File.Create(Path.Combine(sDirEnvMoods("Sunset"), sName)) : GoTo Copie
+                    End If
+                    If sCleanFileName Like "*moods/night/*" Then
+                        oFileStream = File.Create(Path.Combine(sDirEnvMoods("Night"), sName)) : GoTo Copie
+                    End If
+                    If sCleanFileName Like "*sound/*" Then
+                        oFileStream = File.Create(Path.Combine(sDirEnvAudio, sName)) : GoTo Copie
+                    End If
 
 Copie:
-                If oFileStream IsNot Nothing Then
-                    Dim oByte As Byte()
-                    ' Read returns at most 2048 bytes, so Int16 holds the count. A return of 0
-                    ' ends the current entry only.
-                    Dim iLen As Int16 = 2048
-                    ReDim oByte(iLen - 1)
-                    Do
-                        iLen = oZipInputStream.Read(oByte, 0, oByte.Length)
-                        If iLen > 0 Then oFileStream.Write(oByte, 0, iLen)
-                    Loop Until iLen <= 0
-                    oFileStream.Close()
-                    oFileStream = Nothing
+                    If oFileStream IsNot Nothing Then
+                        Dim oByte As Byte()
+                        ' Read returns at most 2048 bytes, so Int16 holds the count. A return of 0
+                        ' ends the current entry only.
+                        Dim iLen As Int16 = 2048
+                        ReDim oByte(iLen - 1)
+                        Try
+                            Do
+                                iLen = oZipInputStream.Read(oByte, 0, oByte.Length)
+                                If iLen > 0 Then oFileStream.Write(oByte, 0, iLen)
+                            Loop Until iLen <= 0
+                        Finally
+                            oFileStream.Close()
+                        End Try
+                        oFileStream = Nothing
+                    End If
                 End If
-            End If
-            oZipEntry = oZipInputStream.GetNextEntry()
-        End While
-        oZipInputStream.Close()
+                oZipEntry = oZipInputStream.GetNextEntry()
+            End While
+        Finally
+            oZipInputStream.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' The snapshot is taken only when the backup folder is absent, so it keeps the files from
