@@ -168,6 +168,22 @@ Public Class ToolTests2
     End Sub
 
     <Fact>
+    Public Sub CacheGrabberListsNothingWhileTheCacheFolderIsMissing()
+        Directory.Move(moGame.PathCache, moGame.PathCache & ".away")
+        Try
+            Using oForm As New frmGrabber
+                oForm.Show()
+                oForm.ctrlGame.Selected = moGame
+                Assert.Equal(0, oForm.lstCache.GetItems.Count)
+                oForm.cmdClearCache.PerformClick()
+                Assert.Equal(Cursors.Default, oForm.Cursor)
+            End Using
+        Finally
+            Directory.Move(moGame.PathCache & ".away", moGame.PathCache)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ModSwapperInstallsRemovesAndPurgesAMod()
         Dim sImage As String = Path.Combine(moGame.PathUser, "Bay", "Media", "Texture", "Image", msId & ".dds")
         File.WriteAllText(sImage, "orig")

@@ -28,12 +28,13 @@ Public Class frmGrabber
 #Region "Display"
     ''' <summary>
     ''' Lists every file directly in the selected game's cache folder; subfolders are not read.
-    ''' GetFiles throws if the folder is missing.
+    ''' A missing folder (the game has cached nothing yet) lists nothing.
     ''' </summary>
     Private Sub PDisplay()
         Me.lstCache.Clear()
         Dim sCache As String = Me.ctrlGame.Selected.PathCache
         Dim sFic As String
+        If Not IO.Directory.Exists(sCache) Then Return
         Me.Cursor = Cursors.WaitCursor
         For Each sFic In IO.Directory.GetFiles(sCache)
             Me.lstCache.DisplayFile(sFic, "", Nothing)
@@ -59,6 +60,8 @@ Public Class frmGrabber
     Private Sub cmdClearCache_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdClearCache.Click
         If MsgBoxResult.Ok = MsgBox(moTrad.Trad("MSG_CLEARCACHE"), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) Then
             Dim sCache As String
+            ' A missing cache folder has nothing to clear.
+            If Not IO.Directory.Exists(Me.ctrlGame.Selected.PathCache) Then Return
             For Each sCache In IO.Directory.GetFiles(Me.ctrlGame.Selected.PathCache)
                 ' A file that cannot be deleted is skipped, so the loop goes on and that file
                 ' stays in the list after the refresh.
