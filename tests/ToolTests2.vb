@@ -15,6 +15,7 @@ Public Class ToolTests2
     Private ReadOnly moGame As TMGame
     Private ReadOnly moSeen As New List(Of String)
     Private meAnswer As DialogResult = DialogResult.OK
+    Private meFileAnswer As DialogResult = DialogResult.OK
     Private WithEvents moCloser As New Timer With {.Interval = 100, .Enabled = True}
 
     Public Sub New()
@@ -31,13 +32,23 @@ Public Class ToolTests2
         Next
     End Sub
 
-    ''' <summary>Each modal dialog is answered with meAnswer; its message (or type) is kept.</summary>
+    ''' <summary>
+    ''' Each modal dialog is answered with meAnswer, the save dialog with meFileAnswer; its message (or
+    ''' type) is kept. Mono's file dialog gives OK only through its own Save button.
+    ''' </summary>
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles moCloser.Tick
         For Each oForm As Form In New ArrayList(Application.OpenForms)
             If Not oForm.Modal Then Continue For
             Dim oText As FieldInfo = oForm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             moSeen.Add(If(oText Is Nothing, oForm.GetType.Name, CStr(oText.GetValue(oForm))))
-            oForm.DialogResult = meAnswer
+            If oText IsNot Nothing Then
+                oForm.DialogResult = meAnswer
+            ElseIf meFileAnswer = DialogResult.OK Then
+                Dim oDialog As Object = oForm.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oForm)
+                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oDialog), Button).PerformClick()
+            Else
+                oForm.DialogResult = meFileAnswer
+            End If
         Next
     End Sub
 
@@ -267,6 +278,11 @@ Public Class ToolTests2
             oForm.Show()
             DropOn(oForm.lstRess, sMap)
             oForm.dlgZip.FileName = sZip
+            ' Cancelled with the name of an earlier run still in the dialog: no pack is made.
+            meFileAnswer = DialogResult.Cancel
+            oForm.cmdTrtFull.PerformClick()
+            Assert.False(File.Exists(sZip))
+            meFileAnswer = DialogResult.OK
             oForm.cmdTrtFull.PerformClick()
         End Using
         Using oZip As New ZipFile(sZip)

@@ -67,8 +67,8 @@ Public Class frmInstaller
             Case "PACKINSTALL"
                 Me.lstRess.Install("Zip Pack Installer", sender Is Me.cmdTrtFull)
             Case "PACK"
-                Me.dlgZip.ShowDialog()
-                If Me.dlgZip.FileName <> "" Then
+                ' A cancelled dialog keeps the name of an earlier run, so only OK goes on.
+                If Me.dlgZip.ShowDialog() = DialogResult.OK AndAlso Me.dlgZip.FileName <> "" Then
                     Dim sGuid As String = Me.lstRess.CreateZip(Me.dlgZip.FileName, sender Is Me.cmdTrtFull)
                     ' An empty GUID from CreateZip ends here, before the upload offer.
                     If sGuid = "" Then

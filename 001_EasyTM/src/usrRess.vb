@@ -484,10 +484,13 @@ Public Class usrRess
         oZip = New ZipOutputStream(File.Create(sFile))
         oZip.SetLevel(9)
 
-        For Each oItem In IIf(bFull, Me.lstRess.Items, Me.lstRess.SelectedItems)
-            Call PZipFile(oZip, oItem.Text, oItem.SubItems(5).Text, oItem.SubItems(6).Text)
-        Next
-        oZip.Close()
+        Try
+            For Each oItem In IIf(bFull, Me.lstRess.Items, Me.lstRess.SelectedItems)
+                Call PZipFile(oZip, oItem.Text, oItem.SubItems(5).Text, oItem.SubItems(6).Text)
+            Next
+        Finally
+            oZip.Close()
+        End Try
         Me.Parent.Cursor = Cursors.Default
         Return sEnv
     End Function
@@ -526,22 +529,25 @@ Public Class usrRess
         Catch e As Exception
         End Try
         Dim oZip As New ZipFile(sPack), oEntry As ZipEntry, oStream As System.IO.Stream
-        For Each oEntry In oZip
-            ' Folder entries and entries whose path resolves outside the temp folder are skipped,
-            ' here and when listing.
-            If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
-            oStream = oZip.GetInputStream(oEntry)
-            Call Tools.PExtract(oStream, System.IO.Path.Combine(msZipPath, oEntry.Name))
-        Next
+        Try
+            For Each oEntry In oZip
+                ' Folder entries and entries whose path resolves outside the temp folder are
+                ' skipped, here and when listing.
+                If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
+                oStream = oZip.GetInputStream(oEntry)
+                Call Tools.PExtract(oStream, System.IO.Path.Combine(msZipPath, oEntry.Name))
+            Next
 
-        For Each oEntry In oZip
-            If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
-            Call DisplayFile(System.IO.Path.Combine(msZipPath, oEntry.Name))
-        Next
+            For Each oEntry In oZip
+                If oEntry.IsDirectory OrElse Not PIsInZipPath(oEntry.Name) Then Continue For
+                Call DisplayFile(System.IO.Path.Combine(msZipPath, oEntry.Name))
+            Next
 
-        oZip.Close()
+        Finally
+            oZip.Close()
 
-        Me.Parent.Cursor = Cursors.Default
+            Me.Parent.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Function PIsInZipPath(ByVal sName As String) As Boolean
