@@ -410,16 +410,31 @@ Public Class ToolTests3
         oForm.cmdMCDelete.PerformClick()
         Assert.Equal("Nadeo=3 player1=15 player2=7", Coppers(oForm))
         Dim oTexts As List(Of String) = moDlg.Answer()
+        oForm.txtPrice.Text = ""
+        oForm.cmdCalc.PerformClick()
         oForm.txtPrice.Text = "501"
         oForm.cmdCalc.PerformClick()
         oForm.txtPrice.Text = "7"
         oForm.cmdCalc.PerformClick()
-        Assert.Equal({"The price cannot be more than 500 coppers.", "The coppers of the beneficiaries are more than the price."}, oTexts)
+        Assert.Equal({"The price cannot be more than 500 coppers.", "The price cannot be more than 500 coppers.", "The coppers of the beneficiaries are more than the price."}, oTexts)
         Assert.Equal("Nadeo=1 player1=-1 player2=7", Coppers(oForm))
         ' With no login, registration is off and Nadeo keeps the rest.
         Dim oNoLogin As frmManiaCode = NewWizard("")
         Assert.True(oNoLogin.chkNoReg.Checked And Not oNoLogin.chkNoReg.Enabled And Not oNoLogin.cmdCalc.Enabled)
         Assert.Equal("Nadeo=10", Coppers(oNoLogin))
+    End Sub
+
+    <Fact>
+    Public Sub ManiaCodeGoChecksAndSplitsAnEditedPrice()
+        Dim oForm As frmManiaCode = NewWizard("player1")
+        Dim sName As String = "mc" & msId
+        oForm.txtPrice.Text = "501"
+        Assert.Equal({"The price cannot be more than 500 coppers."}, Go(oForm, sName))
+        Assert.DoesNotContain(Saved(), Function(s) s.StartsWith("ML;" & sName & ";"))
+        oForm.txtPrice.Text = "30"
+        Assert.Equal({"The ManiaCode " & sName & " is registered."}, Go(oForm, sName))
+        Assert.Contains("ML;" & sName & ";player1;http://files.example/pub/" & sName & ".xml;30", Saved())
+        Assert.Contains("MCP;" & sName & ";player1;27", Saved())
     End Sub
 
     <Fact>

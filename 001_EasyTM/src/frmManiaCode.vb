@@ -231,8 +231,8 @@ Public Class frmManiaCode
   End Sub
 
   Private Sub RecalculateCoppers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
-    ' Prices above 500 are rejected before any split is computed.
-    If CDbl(txtPrice.Text) > 500 Then
+    ' A price that is not a number or is above 500 is rejected before any split is computed.
+    If Not IsNumeric(txtPrice.Text) OrElse CDbl(txtPrice.Text) > 500 Then
       MsgBox(moTrad.Trad("ERR_PRICE"), MsgBoxStyle.Critical)
     Else
       If Not RecalculateCoppers() Then
@@ -321,6 +321,16 @@ Public Class frmManiaCode
   Private Function PVariousChecks() As Boolean
     If txtMCName.Text = "" Then
       MsgBox(moTrad.Trad("ERR_NAME"), MsgBoxStyle.Critical)
+      Return False
+    ElseIf chkNoReg.Checked Then
+      Return True
+    ElseIf Not IsNumeric(txtPrice.Text) OrElse CDbl(txtPrice.Text) > 500 Then
+      ' The price is checked and split again as Calc does, so the price registered and the
+      ' shares sent always match, even when Calc was not pressed after an edit.
+      MsgBox(moTrad.Trad("ERR_PRICE"), MsgBoxStyle.Critical)
+      Return False
+    ElseIf Not RecalculateCoppers() Then
+      MsgBox(moTrad.Trad("ERR_BENEF"), MsgBoxStyle.Critical)
       Return False
     Else
       Return True
