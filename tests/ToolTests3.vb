@@ -318,6 +318,14 @@ Public Class ToolTests3
     End Sub
 
     <Fact>
+    Public Sub SolverOpensWithoutProfiles()
+        Directory.CreateDirectory(Path.Combine(msDir, "GameData", "Profiles"))
+        Dim oForm As frmSolver = Shown(New frmSolver(New TMComLib.Game.TMSunrise(msDir)))
+        Assert.Equal(0, oForm.cboProfile.Items.Count)
+        Assert.Equal("Brain Teaser", oForm.tvwPuzzle.SelectedNode.Text)
+    End Sub
+
+    <Fact>
     Public Sub SolverFailedDownloadPutsPlayerReplayBack()
         Dim sProfile As String = "A" & msId
         NewFile(msAutosaves, sProfile & "_Work Around.Replay.Gbx", "mine")

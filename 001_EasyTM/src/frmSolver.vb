@@ -65,7 +65,7 @@ Public Class frmSolver
         Dim sProfiles() As String
 
         cboProfile.Items.Clear()
-        ' With no profile files the list stays empty and selecting index 0 below throws.
+        ' With no profile files the list stays empty and no profile is selected below.
         sProfiles = Directory.GetFiles(Me.msProfileDir, "*.Profile.Gbx")
 
         For Each sProfile In sProfiles
@@ -77,7 +77,7 @@ Public Class frmSolver
         Next
 
         'Set default selection 
-        cboProfile.SelectedIndex = 0
+        If cboProfile.Items.Count > 0 Then cboProfile.SelectedIndex = 0
 
     End Sub
 
