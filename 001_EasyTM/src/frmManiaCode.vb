@@ -682,9 +682,11 @@ Public Class frmManiaCode
 
   Private Sub PUpload(ByVal sFile As String, ByVal sURL As String)
     Try
-      ' On failure, one more attempt is made after 200 ms. A second failure propagates to the
-      ' caller, where it is reported per file or per script.
+      ' On failure, one more attempt is made after 200 ms. A second failure, or a cancel in the
+      ' progress dialog, propagates to the caller, where it is reported per file or per script.
       My.Computer.Network.UploadFile(sFile, sURL, goPar.Param("FTPUser"), goPar.Param("FTPPwd"), True, 3000, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
+    Catch ex As OperationCanceledException
+      Throw
     Catch ex As Exception
       Call System.Threading.Thread.Sleep(200)
 

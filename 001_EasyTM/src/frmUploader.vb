@@ -96,6 +96,8 @@ Public Class frmUploader
             Try
                 Me.txtLink.Text = ""
                 Upload(oURL)
+            Catch ex As OperationCanceledException
+                ' The user cancelled in the progress dialog: no retry and no message.
             Catch ex As Exception
                 ' One retry after 200 ms. Only the second error is reported.
                 Try
@@ -111,8 +113,8 @@ Public Class frmUploader
 
 
     Private Sub Upload(ByRef oURL As Uri)
-        ' Shows progress, waits up to 3000 ms, and a user cancel throws, so it counts as a
-        ' failure.
+        ' Shows progress and waits up to 3000 ms. A user cancel throws OperationCanceledException,
+        ' which cmdUpload_Click does not retry.
         My.Computer.Network.UploadFile(Me.msFile, oURL.AbsoluteUri, goPar.Param("FTPUser"), goPar.Param("FTPPwd"), True, 3000, FileIO.UICancelOption.ThrowException)
         Me.msURL = System.Uri.EscapeUriString("http://" & goPar.Param("HTTPPath").Replace("http://", "") & "/" & Path.GetFileName(Me.msFile))
         ' Runs after msURL is set, and also copies the new link to the clipboard.
