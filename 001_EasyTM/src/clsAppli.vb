@@ -83,6 +83,8 @@ Public Class clsAppli
             oPSI.FileName = msFilePath
             oPSI.Arguments = msParam
             oProcess = Process.Start(oPSI)
+            ' The program runs on by itself; only its handle is released here.
+            If oProcess IsNot Nothing Then oProcess.Dispose()
         End If
     End Sub
 
