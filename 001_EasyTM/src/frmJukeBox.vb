@@ -130,6 +130,13 @@ Public Class frmJukeBox
         goPar.SaveParams()
     End Sub
 
+    ''' <summary>
+    ''' The player is shared with the tray and outlives the form, so its events are let go here.
+    ''' </summary>
+    Private Sub frmJukeBox_ReleasePlayer(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        moPlay = Nothing
+    End Sub
+
 
 #End Region
 
