@@ -153,6 +153,11 @@ Public Class frmAlarm
         timUTC.Value = timStart.Value.ToUniversalTime
     End Sub
 
+    Private Sub frmAlarm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        ' The banner is read from its file at each opening, so it is released with the form.
+        If Panel1.BackgroundImage IsNot Nothing Then Panel1.BackgroundImage.Dispose()
+    End Sub
+
     Private Sub frmAlarm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Visible = True
         If msName <> "" Then
