@@ -137,6 +137,19 @@ Public Class ComLibTests
     End Sub
 
     <Fact>
+    Public Sub ProtocolRegisteredWithDefaultsIsFound()
+        Dim oProt As New TMComLib.Protocol("tmtest" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Assert.False(oProt.IsRegistered)
+        Try
+            oProt.Register()
+            Assert.True(oProt.IsRegistered)
+        Finally
+            oProt.UnRegister()
+        End Try
+        Assert.False(oProt.IsRegistered)
+    End Sub
+
+    <Fact>
     Public Sub FileTypePaths()
         Dim oSkin As New FileType("SKIN", "Skins\Vehicles\[CARENV]", "Skins\[ENV]", True, False)
         Assert.Equal(Path.Combine("Skins\Vehicles\StadiumCar", "a.zip"), oSkin.Path("STADIUM", "Mine", "a.zip"))

@@ -14,8 +14,10 @@ Public Class Protocol
             Dim sExe As String
             ' A missing key makes OpenSubKey return Nothing, so GetValue throws and the Catch
             ' reports False.
-            sExe = CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\" & msProt & "\shell\open\command", False).GetValue(""))
-            Return sExe Like ("*" & Application.ExecutablePath & "*")
+            Using oKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\" & msProt & "\shell\open\command", False)
+                sExe = CStr(oKey.GetValue(""))
+            End Using
+            Return InStr(sExe, Application.ExecutablePath) > 0
         Catch ex As Exception
             Return False
         End Try
@@ -28,25 +30,30 @@ Public Class Protocol
     Public Sub Register(Optional ByVal sPath As String = "", Optional ByVal sExe As String = "")
         Dim oKey As RegistryKey
         If sPath = "" Then sPath = My.Application.Info.DirectoryPath
-        If sExe = "" Then sExe = My.Application.Info.AssemblyName
+        If sExe = "" Then sExe = Path.GetFileName(Application.ExecutablePath)
 
         'Register the protocol
         oKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\" & msProt)
         oKey.SetValue("", "URL: " & msProt & " Protocol")
         ' The empty "URL Protocol" value is what makes Windows treat this key as a link scheme.
         oKey.SetValue("URL Protocol", "")
+        oKey.Close()
 
         'Set Icon file
         oKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\" & msProt & "\DefaultIcon")
         oKey.SetValue("", Path.Combine(sPath, sExe))
+        oKey.Close()
 
         'Create exe to start
         oKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\" & msProt & "\shell")
+        oKey.Close()
         oKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\" & msProt & "\shell\open")
+        oKey.Close()
         oKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Classes\" & msProt & "\shell\open\command")
         ' Both the exe path and %1 are quoted, so a path or link containing spaces reaches the
         ' program as one argument.
         oKey.SetValue("", """" & Path.Combine(sPath, sExe) & """ ""%1""")
+        oKey.Close()
 
     End Sub
 
