@@ -99,7 +99,8 @@ Public Class TMUPClientTests
     Public Sub QueuedListIsDownloadedInstalledAndLogged()
         File.WriteAllText(Path.Combine(msWeb, msId & ".Challenge.Gbx"), "map")
         File.WriteAllText(Path.Combine(msWeb, msId & ".ogg"), "ogg")
-        File.WriteAllText(Path.Combine(msWeb, "list.txt"), msHost & msId & ".Challenge.Gbx|MAP|BAY" & vbLf & msHost & "none.gbx|MAP|BAY" & vbLf & msHost & msId & ".ogg#MUSIC#BAY")
+        ' The map's link carries a query: the file takes its name from the link's path alone.
+        File.WriteAllText(Path.Combine(msWeb, "list.txt"), msHost & msId & ".Challenge.Gbx?v=2|MAP|BAY" & vbLf & msHost & "none.gbx|MAP|BAY" & vbLf & msHost & msId & ".ogg#MUSIC#BAY")
         Dim oDisplay As FakeDisplay = Run(New FakeDisplay, "list.txt|TMUP_LIST")
         Assert.Equal("map", File.ReadAllText(Path.Combine(msUser, "Tracks", "Challenges", "EasyTM", msId & ".Challenge.Gbx")))
         Dim sMusic As String = Path.Combine(msUser, "Skins", "ChallengeMusics", msId & ".ogg")

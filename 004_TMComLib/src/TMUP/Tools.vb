@@ -79,7 +79,7 @@ Public Class Tools
         Try
             sFileName = oResponse.GetResponseHeader("Content-Disposition")
             ' The name is the text between the first pair of quotes. With no header or no quotes,
-            ' index 1 throws and the last segment of the response link is used instead.
+            ' index 1 throws and the last segment of the response link's path is used instead.
             sFileName = sFileName.Split(""""c)(1)
             Return NameOnly(sFileName)
         Catch ex As Exception
@@ -87,7 +87,7 @@ Public Class Tools
         End Try
 
         Try
-            sFileName = oResponse.ResponseUri.AbsoluteUri
+            sFileName = oResponse.ResponseUri.AbsolutePath
             sFileName = sFileName.Split("/")(sFileName.Split("/").Length - 1)
             sFileName = Web.HttpUtility.UrlDecode(sFileName)
             Return NameOnly(sFileName)
