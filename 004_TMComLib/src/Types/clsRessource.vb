@@ -972,6 +972,7 @@ Public Class clsRessource
         Dim oStream As FileStream = File.OpenRead(sSourceFile)
         Dim buffer As Byte() = New Byte(CInt(oStream.Length) - 1) {}
         oStream.Read(buffer, 0, buffer.Length)
+        oStream.Close()
 
         Dim entry As ZipEntry = New ZipEntry(sDestFile)
         oOutZip.PutNextEntry(entry)
@@ -995,11 +996,14 @@ Public Class clsRessource
         Dim nLength As Int16
         Dim buffer(nAccLen - 1) As Byte
 
-        Do
-            nLength = oStream.Read(buffer, 0, buffer.Length)
-            If nLength > 0 Then ofs.Write(buffer, 0, nLength)
-        Loop While nLength > 0
-        ofs.Close()
+        Try
+            Do
+                nLength = oStream.Read(buffer, 0, buffer.Length)
+                If nLength > 0 Then ofs.Write(buffer, 0, nLength)
+            Loop While nLength > 0
+        Finally
+            ofs.Close()
+        End Try
 
         ofs = Nothing
     End Sub
