@@ -14,7 +14,7 @@ Public Class Log
     Private miCount As Long
     Public Shared Sub InitLog(ByVal sFile As String, ByRef bDel As String)
         Try
-            If bDel Then File.Delete(sFile)
+            If bDel Then File.Delete(String.Format(sFile, Date.Today.ToString("yyyy-MM-dd")))
         Catch ex As Exception
 
         End Try

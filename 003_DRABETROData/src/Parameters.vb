@@ -37,8 +37,9 @@ Public Class Parameters
     ''' anything throws, the file is kept.
     ''' </summary>
     Private Sub ParseFile(ByVal sFile As String)
+        Dim oStream As StreamReader = Nothing
         Try
-            Dim oStream As New StreamReader(sFile)
+            oStream = New StreamReader(sFile)
             ' A value containing "=" keeps only the part before the second "=".
             Dim vx = oStream.ReadLine.Split("=")
             Me(vx(0)) = vx(1)
@@ -47,6 +48,8 @@ Public Class Parameters
             File.Delete(sFile)
         Catch ex As Exception
 
+        Finally
+            If oStream IsNot Nothing Then oStream.Close()
         End Try
     End Sub
     Public Sub ParseFolder(ByVal sFolder As String)

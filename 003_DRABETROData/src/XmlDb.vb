@@ -48,12 +48,14 @@ Public Class XmlDb
         Dim wr As System.Net.HttpWebRequest = DirectCast(System.Net.WebRequest.Create(sURL), System.Net.HttpWebRequest)
         ' The connection is closed after the response instead of being kept for reuse.
         wr.KeepAlive = False
+        Dim ws As System.Net.HttpWebResponse = Nothing
         Try
-            Dim ws As System.Net.HttpWebResponse = DirectCast(wr.GetResponse(), System.Net.HttpWebResponse)
+            ws = DirectCast(wr.GetResponse(), System.Net.HttpWebResponse)
             moXml.Load(ws.GetResponseStream())
             ws.Close()
             Return True
         Catch ex As Exception
+            If ws IsNot Nothing Then ws.Close()
             InitXMLFile()
             Return False
         End Try
