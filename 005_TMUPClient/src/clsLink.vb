@@ -104,11 +104,11 @@ Friend Class clsLink
     Public Function Download() As Boolean
         Dim Bytes() As Byte = New [Byte](999) {}
         Dim NbB As Integer
-        Dim oFS As FileStream
+        Dim oFS As FileStream = Nothing
         Dim lSize As Long
         Dim lRead As Long
         Dim oRq As Net.HttpWebRequest = Nothing
-        Dim oRs As Net.HttpWebResponse
+        Dim oRs As Net.HttpWebResponse = Nothing
         Dim oStr As Stream
 
         ' Cancel
@@ -183,6 +183,8 @@ Friend Class clsLink
             Return True
 
         Catch ex As Exception
+            If oFS IsNot Nothing Then oFS.Close()
+            If oRs IsNot Nothing Then oRs.Close()
             Return False
         End Try
 
