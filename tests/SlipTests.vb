@@ -139,6 +139,38 @@ Public Class SlipTests
     End Sub
 
     <Fact>
+    Public Sub AlarmOfNextDayOpensAlarmWindow()
+        TestProgram.Start("TMN")
+        Dim sRadio As String = Path.Combine(TestProgram.sGames, "Radio", "Radio.exe")
+        Directory.CreateDirectory(Path.GetDirectoryName(sRadio))
+        File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
+        File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
+        File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
+        ' Honolulu (UTC-10) then Kiritimati (UTC+14), neither with summer time: the clock moves on
+        ' exactly one day while the program runs, to the same time of the next day.
+        Dim sTZ As String = Environment.GetEnvironmentVariable("TZ")
+        Environment.SetEnvironmentVariable("TZ", "Pacific/Honolulu") : TimeZoneInfo.ClearCachedData()
+        Try
+            Using oMenu As New frmMenu()
+                oMenu.SysIcon.Visible = False
+                ' An alarm for tomorrow, five seconds after this time of day.
+                Dim dtDue As Date = Now.AddSeconds(5)
+                File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
+                    "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
+                    Weekday(dtDue.AddDays(1), FirstDayOfWeek.Monday), dtDue.ToUniversalTime, sRadio))
+                oMenu.InitRadio(False)
+                Environment.SetEnvironmentVariable("TZ", "Pacific/Kiritimati") : TimeZoneInfo.ClearCachedData()
+                Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
+                File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
+                Assert.True(bOpened)
+                Application.OpenForms.OfType(Of frmAlarm).Single().Close()
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("TZ", sTZ) : TimeZoneInfo.ClearCachedData()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeletedSearchEngineGoneAfterOK()
         TestProgram.Start()
         Dim sParam As String = Path.Combine(TestProgram.sData, "Param")

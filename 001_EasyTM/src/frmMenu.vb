@@ -721,9 +721,10 @@ Public Class frmMenu
     End Sub
 
     ''' <summary>
-    ''' Finds the earliest active alarm ("X") for today that is still in the future. Days count
-    ''' Monday = 1 to Sunday = 7. For example, at 14:00 on a Tuesday, alarms at 08:00 and 18:30 pick
-    ''' 18:30. Other days' alarms are not looked at.
+    ''' Finds the earliest active alarm ("X") of the coming week that is still in the future. Days
+    ''' count Monday = 1 to Sunday = 7. For example, at 14:00 on a Tuesday, Tuesday alarms at 08:00
+    ''' and 18:30 pick 18:30; without the 18:30 one, a Wednesday alarm comes before next Tuesday's
+    ''' 08:00.
     ''' </summary>
     Public Sub InitRadio(ByVal bStart As Boolean)
         Dim oLog As New Log("Initialization", "InitRadio")
@@ -736,13 +737,14 @@ Public Class frmMenu
         msNextRadioName = ""
         oLog.Info("Checking for next Alarm in XML file")
         For Each oXml In oDb.ReadAll(IO.Path.Combine(goPar.Param("DataPath"), "Param\Alarm.xml"))
-            If CDbl(oXml.SelectSingleNode("day").InnerText) = Weekday(Now, FirstDayOfWeek.Monday) And _
-               CStr(oXml.SelectSingleNode("active").InnerText) = "X" Then
-                ' The time text is UTC, as frmAlarm stores it; its local time is placed on today's date.
-                dtRadio = Today.Add(Date.Parse(oXml.SelectSingleNode("time").InnerText).ToLocalTime.TimeOfDay)
+            If CStr(oXml.SelectSingleNode("active").InnerText) = "X" Then
+                ' The time text is UTC, as frmAlarm stores it; its local time is placed on the
+                ' alarm's next day, a week later when that day is today and the time has passed.
+                dtRadio = Today.AddDays((CDbl(oXml.SelectSingleNode("day").InnerText) - Weekday(Now, FirstDayOfWeek.Monday) + 7) Mod 7) _
+                          .Add(Date.Parse(oXml.SelectSingleNode("time").InnerText).ToLocalTime.TimeOfDay)
+                If DateTime.Compare(DateTime.Now, dtRadio) >= 0 Then dtRadio = dtRadio.AddDays(7)
 
-                If DateTime.Compare(DateTime.Now, dtRadio) < 0 And _
-                   DateTime.Compare(dtRadio, mdtNextRadioDt) < 0 Then
+                If DateTime.Compare(dtRadio, mdtNextRadioDt) < 0 Then
                     mdtNextRadioDt = dtRadio
                     msNextRadioName = oXml.SelectSingleNode("name").InnerText
                 End If
