@@ -39,6 +39,7 @@ Public Class Tools
 
             sIP = oDoc.SelectSingleNode("ip").InnerText
         Catch ex As Exception
+            If oWebResponse IsNot Nothing Then oWebResponse.Close()
             oLog.Failure(ex)
             Exit Sub
         End Try
@@ -51,9 +52,10 @@ Public Class Tools
             sLine = oFileReader.ReadLine
             If sLine.Split("."c).Length = 4 Then
                 If sLine.Split("."c)(3).Split(":"c).Length = 2 Then
-                    sIP &= ":" & sLine.Split("."c)(3).Split(":"c)(1)
+                    sLine = sIP & ":" & sLine.Split("."c)(3).Split(":"c)(1)
+                Else
+                    sLine = sIP
                 End If
-                sLine = sIP
             End If
             oListOfLine.Add(sLine)
         Loop
@@ -147,13 +149,16 @@ Public Class Tools
         Dim fsOut As FileStream = File.Create(sDest)
         Const coBSize As Int16 = 2048
         Dim abyData(coBSize - 1) As Byte
-        Do
-            iLength = CShort(oStream.Read(abyData, 0, abyData.Length))
-            If (iLength > 0) Then
-                fsOut.Write(abyData, 0, iLength)
-            End If
-        Loop While iLength > 0
-        fsOut.Close()
+        Try
+            Do
+                iLength = CShort(oStream.Read(abyData, 0, abyData.Length))
+                If (iLength > 0) Then
+                    fsOut.Write(abyData, 0, iLength)
+                End If
+            Loop While iLength > 0
+        Finally
+            fsOut.Close()
+        End Try
     End Sub
 
 End Class
