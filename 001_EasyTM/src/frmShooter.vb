@@ -54,12 +54,13 @@ Public Class frmShooter
     Private Sub cmdChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChange.Click
         Dim oEnu As IEnumerator
         Dim oEntry As ZipEntry
+        Dim oZip As ZipFile = Nothing
         Try
             Dim msZipFile As String = IO.Path.Combine(goPar.Param("DataPath"), "Temp\TMShooter.zip")
             My.Computer.Network.DownloadFile(msWebURL, msZipFile, _
                                              "", "", True, 1000, True, _
                                              FileIO.UICancelOption.ThrowException)
-            Dim oZip As New ZipFile(msZipFile)
+            oZip = New ZipFile(msZipFile)
             oEnu = oZip.GetEnumerator()
             While oEnu.MoveNext
                 oEntry = oEnu.Current
@@ -73,6 +74,7 @@ Public Class frmShooter
             GC.WaitForPendingFinalizers()
             IO.File.Delete(IO.Path.Combine(goPar.Param("DataPath"), "Temp\TMShooter.zip"))
         Catch ex As Exception
+            If oZip IsNot Nothing Then oZip.Close()
             MsgBox(moTrad.Trad("ERR_INSTALL"), vbCritical)
         End Try
 
@@ -150,6 +152,7 @@ Public Class frmShooter
 
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
+                cmdShoot.Enabled = True
                 MsgBox(moTrad.Trad("ERR_SHOOT"), vbCritical)
             End Try
         End If
