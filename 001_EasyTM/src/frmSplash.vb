@@ -32,8 +32,10 @@ Public Class frmSplash
         ' Cleared because SetText appends rather than replaces.
         Me.lnkDL.Text = " "
 
-        ' Started in the constructor so the download runs while the form loads.
+        ' Started in the constructor so the download runs while the form loads. A background
+        ' thread, so that a slow counter does not keep the program alive after it quits.
         moThread = New System.Threading.Thread(AddressOf PStartCount)
+        moThread.IsBackground = True
         moThread.Start()
     End Sub
 
