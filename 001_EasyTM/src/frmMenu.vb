@@ -167,7 +167,9 @@ Public Class frmMenu
             SysMenu.RenderMode = ToolStripRenderMode.Professional
             SysMenu.BackColor = Color.White
             SysMenu.ForeColor = Color.Black
-            ' Image.FromFile keeps the file open for as long as the image lives.
+            ' Image.FromFile keeps the file open for as long as the image lives, so the image of
+            ' the previous call is disposed first.
+            If SysMenu.BackgroundImage IsNot Nothing Then SysMenu.BackgroundImage.Dispose()
             SysMenu.BackgroundImage = Image.FromFile(CStr(goListImg.Item("BAN_MENU")))
         End If
 
@@ -980,7 +982,7 @@ Public Class frmMenu
     End Sub
 
     ''' <summary>
-    ''' Every exception is swallowed, so a failed check shows nothing.
+    ''' A failed check shows the FAIL text, as the balloon of the check at start does.
     ''' </summary>
     Private Sub mnuAboutCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAboutCheck.Click
         Dim oUpd As EasyUpdateDll.EasyUpdate
@@ -993,7 +995,7 @@ Public Class frmMenu
                 If MessageBox.Show(moTrad.Trad("MSG_NOUPD"), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then oUpd.DownloadNewVersion("EasyTM")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(moTrad.Trad("FAIL"), My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
