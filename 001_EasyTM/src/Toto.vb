@@ -257,6 +257,7 @@ Public Module Toto
             Dim rKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Nadeo\TmTools\EasyTM")
             ' ToString(3) keeps major.minor.build, for example "2.1.4".
             rKey.SetValue("Version", My.Application.Info.Version.ToString(3))
+            rKey.Close()
             oLog.Info("Loading EasyUpdate module (by Cysania)")
             Dim oUpdate As New EasyUpdateDll.EasyUpdate
             oLog.Info("Checking version on Cysania website")
@@ -373,6 +374,7 @@ Public Module Toto
     Public Function RunNadeoScript(ByVal sURL As String) As String
         Dim oLog As New DRABETRO.Data.Log("Global", "RunNadeoScript")
         sURL = "http://scripts.trackmaniaunited.com/" & sURL
+        Dim oResponse As HttpWebResponse = Nothing
         Try
             ' Only the part before "?" is logged, keeping login and code out of the log.
             oLog.Info("URL = {0}", sURL.Split("?"c)(0))
@@ -382,13 +384,14 @@ Public Module Toto
             oLog.Info("Setting temporary credentials to Nadeo scripts", sURL)
             Dim oCredential As New NetworkCredential("SCRIPT_USER", "SCRIPT_PASSWORD")
             oRequest.Credentials = oCredential
-            Dim oResponse As HttpWebResponse = oRequest.GetResponse
+            oResponse = oRequest.GetResponse
             Dim oReader As New StreamReader(oResponse.GetResponseStream)
             Dim strSource As String = oReader.ReadToEnd
             oResponse.Close()
             oLog.Success()
             Return strSource
         Catch ex As Exception
+            If oResponse IsNot Nothing Then oResponse.Close()
             oLog.Failure(ex)
             Return ""
         End Try
