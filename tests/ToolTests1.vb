@@ -84,9 +84,10 @@ Public Class ToolTests1
     Public Sub OptionsSavesTabsMenuEntriesAndSearchEngines()
         Dim sParam As String = Path.Combine(sData, "Param")
         Dim sSearch As String = File.ReadAllText(Path.Combine(sParam, "Search.xml"))
-        Dim aKeys() As String = {"HTTPPath", "FolderMap", "MusicStart"}
+        Dim aKeys() As String = {"HTTPPath", "FolderMap", "MusicStart", "TSServer", "SkinDL"}
         Dim aOld() As String = Array.ConvertAll(aKeys, Function(s) goPar.Param(s))
         File.Delete(Path.Combine(sParam, "Menu.xml"))
+        goPar.Param("SkinDL") = "Gone"  ' no such folder: its list has no selection
         clsWiki.LoadSearch()
         Dim oForm As New frmOptions(0)
         oForm.Show()
@@ -97,6 +98,7 @@ Public Class ToolTests1
             oForm.txtHTTPPath.Text = "http://maps.example/"
             oForm.txtMapPath.Text = "Mine"
             oForm.chkMusic.Checked = True
+            oForm.txtTSServer.Text = "ts.my.example"
             oForm.txtName.Text = "Stb"
             oForm.cboType.SelectedIndex = 0
             oForm.txtLocation.Text = "/bin/true"
@@ -118,8 +120,9 @@ Public Class ToolTests1
             oItem.Checked = False
             Click(oForm.cmdOK)
 
-            Assert.Equal("http://maps.example/|Mine|1", String.Join("|", Array.ConvertAll(aKeys, Function(s) goPar.Param(s))))
+            Assert.Equal("http://maps.example/|Mine|1|ts.my.example|Gone", String.Join("|", Array.ConvertAll(aKeys, Function(s) goPar.Param(s))))
             Assert.Contains("<param id=""FolderMap"">Mine</param>", File.ReadAllText(Path.Combine(sParam, "Param.xml")))
+            Assert.Contains("<param id=""TSServer"">ts.my.example</param>", File.ReadAllText(Path.Combine(sParam, "Param.xml")))
             Dim oNode As Xml.XmlNode = New XmlDb("menu", "item").ReadAll(Path.Combine(sParam, "Menu.xml"))(0)
             Assert.Equal("Stub|1|/bin/true|-v", String.Join("|", oNode("name").InnerText, oNode("type").InnerText, oNode("location").InnerText, oNode("param").InnerText))
             clsWiki.LoadSearch()

@@ -259,8 +259,8 @@ Partial Public Class frmOptions
         goPar.Param("SimpleMenu") = IIf(Me.chkSimpleMenu.Checked, "1", "0")
         goPar.Param("AltWindow") = IIf(Me.chkAltWin.Checked, "1", "0")
         goPar.Param("MusicStart") = IIf(Me.chkMusic.Checked, "1", "0")
+        Dim oSubKey As RegistryKey = Nothing
         Try
-            Dim oSubKey As RegistryKey
             ' The Run entry lives under LocalMachine. If any step of opening, writing or deleting
             ' it throws, StartWin is stored as "0".
             If goPar.Param("StartWin") = "1" Then
@@ -272,6 +272,8 @@ Partial Public Class frmOptions
             End If
         Catch ex As Exception
             goPar.Param("StartWin") = "0"
+        Finally
+            If oSubKey IsNot Nothing Then oSubKey.Close()
         End Try
 
         goPar.Param("TMNPath") = txtTMNPath.Text
@@ -282,9 +284,10 @@ Partial Public Class frmOptions
         goPar.Param("TMUCCode") = txtTMUCCode.Text
         goPar.Param("RegisterGroup") = IIf(chkAutoReg.Checked, "1", "0")
 
-        goPar.Param("Lang") = Me.lstLang.Items(lstLang.SelectedIndex)
-        goPar.Param("Skin") = Me.lstSkin.Items(lstSkin.SelectedIndex)
-        goPar.Param("SkinDL") = Me.lstSkinDL.Items(lstSkinDL.SelectedIndex)
+        ' A list with no selection (the stored value matched no folder) keeps the stored value.
+        If lstLang.SelectedIndex >= 0 Then goPar.Param("Lang") = Me.lstLang.Items(lstLang.SelectedIndex)
+        If lstSkin.SelectedIndex >= 0 Then goPar.Param("Skin") = Me.lstSkin.Items(lstSkin.SelectedIndex)
+        If lstSkinDL.SelectedIndex >= 0 Then goPar.Param("SkinDL") = Me.lstSkinDL.Items(lstSkinDL.SelectedIndex)
 
         goPar.Param("ProxyIP") = txtProxy.Text
         goPar.Param("ProxyPort") = txtPort.Text
@@ -303,6 +306,13 @@ Partial Public Class frmOptions
         goPar.Param("FTPPath") = txtFTPPath.Text
         goPar.Param("HTTPPath") = txtHTTPPath.Text
 
+        'TeamSpeak
+        goPar.Param("TSServer") = txtTSServer.Text
+        goPar.Param("TSPort") = txtTSPort.Text
+        goPar.Param("TSChannel") = txtTSChannel.Text
+        goPar.Param("TSNick") = txtTSNick.Text
+        goPar.Param("TSLogin") = txtTSLogin.Text
+        goPar.Param("TSPwd") = txtTSPwd.Text
 
         'Sauvegarde et relecture
         goPar.SaveParams()
@@ -333,13 +343,6 @@ Partial Public Class frmOptions
         oXML.CloseWrite()
 
         clsWiki.SaveSearch()
-
-        goPar.Param("TSServer") = txtTSServer.Text
-        goPar.Param("TSPort") = txtTSPort.Text
-        goPar.Param("TSChannel") = txtTSChannel.Text
-        goPar.Param("TSNick") = txtTSNick.Text
-        goPar.Param("TSLogin") = txtTSLogin.Text
-        goPar.Param("TSPwd") = txtTSPwd.Text
 
     End Sub
 
@@ -466,11 +469,11 @@ Partial Public Class frmOptions
         ElseIf MessageBox.Show(moTrad.Trad("MSG_DELSKIN", oList.SelectedItem.ToString), My.Application.Info.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
             Try
                 ' The path is rebuilt with the same Interface\<sPar>_<name> pattern that ListSkin
-                ' strips. The list is reloaded only when the delete succeeds.
+                ' strips. The list is reloaded only when the delete succeeds; a failure is shown.
                 System.IO.Directory.Delete(System.IO.Path.Combine(goPar.Param("AppPath"), "Interface" & "\" & sPar & "_" & oList.SelectedItem.ToString), True)
                 ListSkin(oList, sPar)
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
