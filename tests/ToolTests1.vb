@@ -210,6 +210,9 @@ Public Class ToolTests1
         Pick("Fast")
         Click(oForm.cmdDup, "My Conf")
         Pick("My_Conf")
+        Click(oForm.cmdRename, "Fast", "OK")
+        Assert.True(File.Exists(Path.Combine(oGame.PathConf, "My_Conf.SystemConfig.Gbx")))
+        Pick("My_Conf")
         Click(oForm.cmdRename, "Race")
         Assert.True(File.Exists(Path.Combine(oGame.PathConf, "Race.SystemConfig.Gbx")))
         Assert.False(File.Exists(Path.Combine(oGame.PathConf, "My_Conf.SystemConfig.Gbx")))
@@ -224,7 +227,8 @@ Public Class ToolTests1
         Click(oForm.cmdSwap)
         Pump(Function() File.Exists(sLog) AndAlso File.ReadAllLines(sLog).Length = 2)
         Assert.Equal("TmSunrise.exe /config=Fast.SystemConfig.Gbx|TmSunriseLauncher.exe /config=Fast.SystemConfig.Gbx", String.Join("|", File.ReadAllLines(sLog).OrderBy(Function(x) x)))
-        Assert.Equal(Trad("Lang_Swapper.xml", "MSG_SUPPR", "Race"), moAsked(2))
+        Assert.Equal(Trad("Lang_Swapper.xml", "MSG_NOREN", "My_Conf", "Fast"), moAsked(2))
+        Assert.Equal(Trad("Lang_Swapper.xml", "MSG_SUPPR", "Race"), moAsked(4))
     End Sub
 
     <Fact>

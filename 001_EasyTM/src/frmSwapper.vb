@@ -55,7 +55,7 @@ Public Class frmSwapper
 
     ''' <summary>
     ''' Emptied first so repeated calls do not stack entries; "Default" is always the first row,
-    ''' followed by the names the selected game reports.
+    ''' followed by the names the selected game reports. The entry named sSelConf is selected.
     ''' </summary>
     Private Sub PInitConf(ByRef oList As ListView, ByVal sSelConf As String)
         Dim sConf As String
@@ -64,10 +64,10 @@ Public Class frmSwapper
         oList.Items.Clear()
 
         'On rajoute le default systématiquement
-        oList.Items.Add(csDef)
+        oList.Items.Add(csDef).Selected = (sSelConf = csDef)
 
         For Each sConf In ctrlGame.Selected.ListConfig()
-            oList.Items.Add(sConf)
+            oList.Items.Add(sConf).Selected = (sConf = sSelConf)
         Next
 
     End Sub
@@ -95,11 +95,17 @@ Public Class frmSwapper
 
         If sNewConf <> "" Then
             sSource = IO.Path.Combine(ctrlGame.Selected.PathConf(), lstConf.SelectedItems.Item(0).Text & csExt)
-            ' Overwrite is on, so duplicating onto an existing name replaces that file.
-            sDest = IO.Path.Combine(ctrlGame.Selected.PathConf(), sNewConf & csExt)
+            ' Overwrite is on, so duplicating onto an existing name replaces that file; a copy onto
+            ' itself or onto a name the system refuses shows a message.
+            Try
+                sDest = IO.Path.Combine(ctrlGame.Selected.PathConf(), sNewConf & csExt)
 
-            'On copie le fichier 
-            IO.File.Copy(sSource, sDest, True)
+                'On copie le fichier 
+                IO.File.Copy(sSource, sDest, True)
+            Catch ex As Exception
+                MsgBox(moTrad.Trad("MSG_NODUP", lstConf.SelectedItems.Item(0).Text, sNewConf), MsgBoxStyle.Critical)
+                Exit Sub
+            End Try
 
             'On met à jour la liste
             PInitConf(lstConf, sNewConf)
@@ -126,11 +132,16 @@ Public Class frmSwapper
 
             sSource = IO.Path.Combine(ctrlGame.Selected.PathConf(), lstConf.SelectedItems.Item(0).Text & csExt)
             ' File.Move throws if the target file already exists, unlike the overwriting copy used
-            ' for duplication.
-            sDest = IO.Path.Combine(ctrlGame.Selected.PathConf(), sNewConf & csExt)
+            ' for duplication; that or a name the system refuses shows a message.
+            Try
+                sDest = IO.Path.Combine(ctrlGame.Selected.PathConf(), sNewConf & csExt)
 
-            'on renomme le fichier 
-            IO.File.Move(sSource, sDest)
+                'on renomme le fichier 
+                IO.File.Move(sSource, sDest)
+            Catch ex As Exception
+                MsgBox(moTrad.Trad("MSG_NOREN", lstConf.SelectedItems.Item(0).Text, sNewConf), MsgBoxStyle.Critical)
+                Exit Sub
+            End Try
 
             'On met à jour la liste
             PInitConf(lstConf, sNewConf)
@@ -187,6 +198,11 @@ Public Class frmSwapper
         ctrlGame.Selected.StartGame(lstConf.SelectedItems.Item(0).Text())
         Me.Close()
 
+    End Sub
+
+    Private Sub frmSwapper_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        'Libération de l'image de fond
+        If Panel1.BackgroundImage IsNot Nothing Then Panel1.BackgroundImage.Dispose()
     End Sub
 
 #End Region
