@@ -276,8 +276,7 @@ Public Class ToolTests1
         Dim sOld As String = goPar.Param("BackupPath")
         Dim sDir As String = Path.Combine(Path.GetTempPath(), "EasyTMTests", "Saver")
         If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
-        Directory.CreateDirectory(sDir)
-        goPar.Param("BackupPath") = sDir
+        goPar.Param("BackupPath") = sDir  ' not made yet: nothing listed until the first backup makes it
         Dim oGame As TMGame = Game("TMS")
         Dim sConf As String = Path.Combine(oGame.PathConf, "Fast.SystemConfig.Gbx")
         Dim sText As String = File.ReadAllText(sConf)
@@ -294,6 +293,18 @@ Public Class ToolTests1
             oForm.lstConf.Items(0).Selected = True
             Click(oForm.cmdSuppr, "Yes")
             Assert.Equal(0, Directory.GetFiles(sDir).Length + oForm.lstConf.Items.Count)
+            ' Without a Scores folder the backup fails and says so; the zip it began is closed whole.
+            Dim sScores As String = Path.Combine(oGame.PathUser, "Scores")
+            Directory.Move(sScores, sScores & "_")
+            Try
+                Click(oForm.cmdBackup, "OK")
+            Finally
+                Directory.Move(sScores & "_", sScores)
+            End Try
+            Assert.StartsWith(Trad("Lang_Global.xml", "ERR_NOBACKUP", oGame.NameLong, ""), moAsked(2))
+            Using oZip As New ICSharpCode.SharpZipLib.Zip.ZipFile(Path.Combine(sDir, oForm.lstConf.Items(0).Text))
+                Assert.True(oZip.TestArchive(True))
+            End Using
             oForm.chkBackup.CheckState = CheckState.Unchecked
             Assert.Equal("0", goPar.Param("AutoBackup"))
             Dim sNew As String = Directory.CreateDirectory(Path.Combine(sDir, "New")).FullName

@@ -90,26 +90,29 @@ Public Class clsSaver
         oZipOS.SetLevel(9)
 
         oChrono.Info("Backuping Configs")
-        ' A missing folder throws here, and the error goes to the caller.
-        For Each sFile In IO.Directory.GetFiles(oGame.PathConf, "*.SystemConfig.Gbx")
-            ' Entries go under Config, Profiles and Scores, the folders PRestore matches on.
-            PAddFile(oZipOS, sFile, IO.Path.Combine("Config", IO.Path.GetFileName(sFile)))
-        Next
+        Try
+            ' A missing folder throws here; the zip is closed and the error goes to the caller.
+            For Each sFile In IO.Directory.GetFiles(oGame.PathConf, "*.SystemConfig.Gbx")
+                ' Entries go under Config, Profiles and Scores, the folders PRestore matches on.
+                PAddFile(oZipOS, sFile, IO.Path.Combine("Config", IO.Path.GetFileName(sFile)))
+            Next
 
-        oChrono.Info("Backuping profiles")
-        For Each sFile In IO.Directory.GetFiles(IO.Path.Combine(oGame.PathUser, "Profiles"), "*.Profile.Gbx")
-            PAddFile(oZipOS, sFile, IO.Path.Combine("Profiles", IO.Path.GetFileName(sFile)))
-        Next
+            oChrono.Info("Backuping profiles")
+            For Each sFile In IO.Directory.GetFiles(IO.Path.Combine(oGame.PathUser, "Profiles"), "*.Profile.Gbx")
+                PAddFile(oZipOS, sFile, IO.Path.Combine("Profiles", IO.Path.GetFileName(sFile)))
+            Next
 
-        oChrono.Info("Backuping Scores")
-        For Each sFile In IO.Directory.GetFiles(IO.Path.Combine(oGame.PathUser, "Scores"), "*.Scores.Gbx")
-            PAddFile(oZipOS, sFile, IO.Path.Combine("Scores", IO.Path.GetFileName(sFile)))
-        Next
+            oChrono.Info("Backuping Scores")
+            For Each sFile In IO.Directory.GetFiles(IO.Path.Combine(oGame.PathUser, "Scores"), "*.Scores.Gbx")
+                PAddFile(oZipOS, sFile, IO.Path.Combine("Scores", IO.Path.GetFileName(sFile)))
+            Next
 
-        oChrono.Info("Closing zip")
-        ' Finish writes the zip's central directory; without it the archive cannot be read.
-        oZipOS.Finish()
-        oZipOS.Close()
+            oChrono.Info("Closing zip")
+            ' Finish writes the zip's central directory; without it the archive cannot be read.
+            oZipOS.Finish()
+        Finally
+            oZipOS.Close()
+        End Try
         oZipOS = Nothing
         GC.Collect()
         GC.WaitForPendingFinalizers()
@@ -126,26 +129,28 @@ Public Class clsSaver
         Dim iosZip As IO.Stream
 
         oChrono.Info("Restoring {0} data from zip file : {1}", oGame.NameMedium, sZip)
-        For Each oEntry In oZipReader
-            ' Config entries are matched by file suffix; profiles and scores are matched by their
-            ' folder prefix.
-            If oEntry.Name.ToLower Like "*.SystemConfig.Gbx".ToLower Then
-                iosZip = oZipReader.GetInputStream(oEntry)
-                PExtract(iosZip, IO.Path.Combine(oGame.PathConf, IO.Path.GetFileName(oEntry.Name)))
-            End If
+        Try
+            For Each oEntry In oZipReader
+                ' Config entries are matched by file suffix; profiles and scores are matched by their
+                ' folder prefix.
+                If oEntry.Name.ToLower Like "*.SystemConfig.Gbx".ToLower Then
+                    iosZip = oZipReader.GetInputStream(oEntry)
+                    PExtract(iosZip, IO.Path.Combine(oGame.PathConf, IO.Path.GetFileName(oEntry.Name)))
+                End If
 
-            If oEntry.Name.ToLower Like "Profiles*".ToLower Then
-                iosZip = oZipReader.GetInputStream(oEntry)
-                PExtract(iosZip, IO.Path.Combine(oGame.PathUser, "Profiles\" & IO.Path.GetFileName(oEntry.Name)))
-            End If
+                If oEntry.Name.ToLower Like "Profiles*".ToLower Then
+                    iosZip = oZipReader.GetInputStream(oEntry)
+                    PExtract(iosZip, IO.Path.Combine(oGame.PathUser, "Profiles\" & IO.Path.GetFileName(oEntry.Name)))
+                End If
 
-            If oEntry.Name.ToLower Like "Scores*".ToLower Then
-                iosZip = oZipReader.GetInputStream(oEntry)
-                PExtract(iosZip, IO.Path.Combine(oGame.PathUser, "Scores\" & IO.Path.GetFileName(oEntry.Name)))
-            End If
-        Next
-
-        oZipReader.Close()
+                If oEntry.Name.ToLower Like "Scores*".ToLower Then
+                    iosZip = oZipReader.GetInputStream(oEntry)
+                    PExtract(iosZip, IO.Path.Combine(oGame.PathUser, "Scores\" & IO.Path.GetFileName(oEntry.Name)))
+                End If
+            Next
+        Finally
+            oZipReader.Close()
+        End Try
         oZipReader = Nothing
         GC.Collect()
         GC.WaitForPendingFinalizers()

@@ -69,7 +69,8 @@ Public Class frmSaver
         Dim oItem As ListViewItem
         oList.Items.Clear()
         ' The pattern matches any zip whose name contains NameCode anywhere, so names built in
-        ' cmdBackup_Click are listed. GetFiles throws if BackupPath is empty or does not exist.
+        ' cmdBackup_Click are listed. An empty or missing BackupPath lists nothing.
+        If Not System.IO.Directory.Exists(sPath) Then Exit Sub
         For Each sFile In System.IO.Directory.GetFiles(sPath, "*" & Me.ctrlGame.Selected.NameCode & "*.zip")
             oItem = oList.Items.Add(System.IO.Path.GetFileName(sFile))
         Next
@@ -92,7 +93,12 @@ Public Class frmSaver
         ' Set before every call so clsSaver uses the current folder, which cmdChange_Click can
         ' change.
         clsSaver.sBackupDir = goPar.Param("BackupPath")
-        clsSaver.PBackup(Me.ctrlGame.Selected, sFile)
+        ' A missing game folder fails the backup, shown as the automatic backup shows it.
+        Try
+            clsSaver.PBackup(Me.ctrlGame.Selected, sFile)
+        Catch ex As Exception
+            MsgBox(goTrad.Trad("ERR_NOBACKUP", Me.ctrlGame.Selected.NameLong, ex.Message), MsgBoxStyle.Critical)
+        End Try
         ' Chargement des backup du jeu selectionne
         Me.PInitConf(goPar.Param("BackupPath"), Me.lstConf, sFile)
     End Sub
