@@ -394,6 +394,27 @@ Public Class ToolTests1
     End Sub
 
     <Fact>
+    Public Sub BlockImagesOpenWithNoGamePresent()
+        Dim aCodes() As String = {"TMO", "TMS", "TMN", "TMU"}
+        Dim aOld() As String = Array.ConvertAll(aCodes, Function(s) goPar.Param(s & "Path"))
+        For Each sCode As String In aCodes
+            goPar.Param(sCode & "Path") = Path.Combine(sGames, "None")
+        Next
+        InitGames()
+        Try
+            Using oForm As New frmBlock()
+                oForm.Show()
+                Assert.Equal(0, oForm.cboGames.Items.Count + oForm.cboBloc.Items.Count + oForm.lstImg.Items.Count)
+            End Using
+        Finally
+            For i As Integer = 0 To aCodes.Length - 1
+                goPar.Param(aCodes(i) & "Path") = aOld(i)
+            Next
+            InitGames()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OptionsChecksTheCommunityCodeWithTheSignInStandIn()
         Dim oInfo As New ProcessStartInfo("mono", """" & Path.Combine(sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe") & """ 18931")
         oInfo.UseShellExecute = False

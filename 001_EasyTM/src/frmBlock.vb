@@ -26,9 +26,9 @@ Public Class frmBlock
         For Each oG In goGames.Values
             If oG.Present Then cboGames.Items.Add(oG)
         Next
-        ' Raises cboGames_SelectedIndexChanged, which fills cboBloc and lstImg. Throws when no
-        ' game is present.
-        cboGames.SelectedIndex = 0
+        ' Raises cboGames_SelectedIndexChanged, which fills cboBloc and lstImg. With no game
+        ' present the lists stay empty.
+        If cboGames.Items.Count > 0 Then cboGames.SelectedIndex = 0
 
         ' These indexes follow the designer's column order, which the sub-items in
         ' cboBloc_SelectedIndexChanged must also follow.
