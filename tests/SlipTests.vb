@@ -108,17 +108,23 @@ Public Class SlipTests
         Assert.Equal("upload", File.ReadAllText(Path.Combine(sFtp, "maps", "Up.Replay.Gbx")))
     End Sub
 
-    <Fact>
-    Public Sub AlarmOpensAlarmWindow()
+    ''' <summary>
+    ''' An alarm five seconds after this time of day, iDays on: outside UTC (frmAlarm stores the time
+    ''' in UTC), and for tomorrow, where Honolulu (UTC-10) then Kiritimati (UTC+14), neither with
+    ''' summer time, move the clock on exactly one day while the program runs.
+    ''' </summary>
+    <Theory>
+    <InlineData("Asia/Kolkata", 0, "Asia/Kolkata")>
+    <InlineData("Pacific/Honolulu", 1, "Pacific/Kiritimati")>
+    Public Sub AlarmOpensAlarmWindow(ByVal sZone As String, ByVal iDays As Integer, ByVal sZoneAfter As String)
         TestProgram.Start("TMN")
         Dim sRadio As String = Path.Combine(TestProgram.sGames, "Radio", "Radio.exe")
         Directory.CreateDirectory(Path.GetDirectoryName(sRadio))
         File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
         File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
         File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
-        ' Outside UTC: frmAlarm stores the time in UTC.
         Dim sTZ As String = Environment.GetEnvironmentVariable("TZ")
-        Environment.SetEnvironmentVariable("TZ", "Asia/Kolkata") : TimeZoneInfo.ClearCachedData()
+        Environment.SetEnvironmentVariable("TZ", sZone) : TimeZoneInfo.ClearCachedData()
         Try
             Using oMenu As New frmMenu()
                 oMenu.SysIcon.Visible = False
@@ -126,40 +132,9 @@ Public Class SlipTests
                 Dim dtDue As Date = Now.AddSeconds(5)
                 File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
                     "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
-                    Weekday(dtDue, FirstDayOfWeek.Monday), dtDue.ToUniversalTime, sRadio))
+                    Weekday(dtDue.AddDays(iDays), FirstDayOfWeek.Monday), dtDue.ToUniversalTime, sRadio))
                 oMenu.InitRadio(False)
-                Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
-                File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
-                Assert.True(bOpened)
-                Application.OpenForms.OfType(Of frmAlarm).Single().Close()
-            End Using
-        Finally
-            Environment.SetEnvironmentVariable("TZ", sTZ) : TimeZoneInfo.ClearCachedData()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub AlarmOfNextDayOpensAlarmWindow()
-        TestProgram.Start("TMN")
-        Dim sRadio As String = Path.Combine(TestProgram.sGames, "Radio", "Radio.exe")
-        Directory.CreateDirectory(Path.GetDirectoryName(sRadio))
-        File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
-        File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
-        File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
-        ' Honolulu (UTC-10) then Kiritimati (UTC+14), neither with summer time: the clock moves on
-        ' exactly one day while the program runs, to the same time of the next day.
-        Dim sTZ As String = Environment.GetEnvironmentVariable("TZ")
-        Environment.SetEnvironmentVariable("TZ", "Pacific/Honolulu") : TimeZoneInfo.ClearCachedData()
-        Try
-            Using oMenu As New frmMenu()
-                oMenu.SysIcon.Visible = False
-                ' An alarm for tomorrow, five seconds after this time of day.
-                Dim dtDue As Date = Now.AddSeconds(5)
-                File.WriteAllText(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"), String.Format( _
-                    "<alarm><item id=""0""><name>Wake</name><day>{0}</day><time>{1:HH:mm:ss}</time><active>X</active><location>{2}</location></item></alarm>", _
-                    Weekday(dtDue.AddDays(1), FirstDayOfWeek.Monday), dtDue.ToUniversalTime, sRadio))
-                oMenu.InitRadio(False)
-                Environment.SetEnvironmentVariable("TZ", "Pacific/Kiritimati") : TimeZoneInfo.ClearCachedData()
+                Environment.SetEnvironmentVariable("TZ", sZoneAfter) : TimeZoneInfo.ClearCachedData()
                 Dim bOpened As Boolean = WaitFor(Function() File.Exists(Path.Combine(TestProgram.sGames, "Radio", "started.log")))
                 File.Delete(Path.Combine(TestProgram.sData, "Param", "Alarm.xml"))
                 Assert.True(bOpened)
