@@ -391,8 +391,11 @@ Public Class ToolTests2
         Dim sSrc As String = Path.Combine(msDir, "src")
         WriteMap(Path.Combine(sSrc, "a1.Challenge.Gbx"), "Bay", "bob")
         WriteMap(Path.Combine(sSrc, "a10.Challenge.Gbx"), "Bay", "ann")
+        ' A game with nothing installed yet: it has no log folder.
+        If Directory.Exists(Path.Combine(TestProgram.sData, "Log", "TMS")) Then Directory.Delete(Path.Combine(TestProgram.sData, "Log", "TMS"), True)
         Using oForm As New frmMapFilter
             oForm.Show()
+            oForm.ctrlGame.Selected = moGame
             oForm.txtSource.Text = sSrc
             oForm.txtDest.Text = Path.Combine(msDir, "dst")
             oForm.txtSub.Text = "{AUTHOR}"

@@ -244,6 +244,8 @@ Public Class frmMapFilter
 
         Next
 
+        ' The game's log folder is missing until something is installed for it.
+        Directory.CreateDirectory(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode))
         oDb.SaveWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
         oDb.CloseWrite()
 
