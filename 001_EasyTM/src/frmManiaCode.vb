@@ -231,15 +231,23 @@ Public Class frmManiaCode
   End Sub
 
   Private Sub RecalculateCoppers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
+    PCheckPrice()
+  End Sub
+
+  ''' <summary>
+  ''' Calc, and Go before registering: False, with its message, when the price or the split fails.
+  ''' </summary>
+  Private Function PCheckPrice() As Boolean
     ' A price that is not a number or is above 500 is rejected before any split is computed.
     If Not IsNumeric(txtPrice.Text) OrElse CDbl(txtPrice.Text) > 500 Then
       MsgBox(moTrad.Trad("ERR_PRICE"), MsgBoxStyle.Critical)
-    Else
-      If Not RecalculateCoppers() Then
-        MsgBox(moTrad.Trad("ERR_BENEF"), MsgBoxStyle.Critical)
-      End If
+      Return False
+    ElseIf Not RecalculateCoppers() Then
+      MsgBox(moTrad.Trad("ERR_BENEF"), MsgBoxStyle.Critical)
+      Return False
     End If
-  End Sub
+    Return True
+  End Function
 
   ''' <summary>
   ''' Splits the price into coppers per login. Nadeo always gets the ceiling of a tenth, every other
@@ -324,13 +332,9 @@ Public Class frmManiaCode
       Return False
     ElseIf chkNoReg.Checked Then
       Return True
-    ElseIf Not IsNumeric(txtPrice.Text) OrElse CDbl(txtPrice.Text) > 500 Then
+    ElseIf Not PCheckPrice() Then
       ' The price is checked and split again as Calc does, so the price registered and the
       ' shares sent always match, even when Calc was not pressed after an edit.
-      MsgBox(moTrad.Trad("ERR_PRICE"), MsgBoxStyle.Critical)
-      Return False
-    ElseIf Not RecalculateCoppers() Then
-      MsgBox(moTrad.Trad("ERR_BENEF"), MsgBoxStyle.Critical)
       Return False
     Else
       Return True
