@@ -14,7 +14,7 @@ Friend Class clsListener
         bStop = False
         bNext = False
         mbAutoEnd = bAutoEnd
-        sTMUPPath = Path.Combine(CType(Toto.goPar.Param("DataPath"), String), "TMUP")
+        sTMUPPath = Path.Combine(Toto.goPar.Param("DataPath"), "TMUP")
         oDisplay = oDisp
         oDisplay.InitDisplay()
         NewLink()
