@@ -75,7 +75,7 @@ Friend Class clsLink
                 moListener.oDisplay.SetData(msTMUP, msURL, msGame, msEnv, msType, "")
                 msTarget = ""
                 System.Windows.Forms.Application.DoEvents()
-                Return 0
+                Return ErrorCode.NoError
             End If
 
 
@@ -86,18 +86,18 @@ Friend Class clsLink
                 ' and file name.
                 msTarget = moGame.TypeGet(msType).Path(moGame, msEnv, "", "")
                 System.Windows.Forms.Application.DoEvents()
-                Return 0
+                Return ErrorCode.NoError
             Else
 
                 moListener.oDisplay.SetData(msTMUP, msURL, msGame, msEnv, msType, "")
                 System.Windows.Forms.Application.DoEvents()
-                Return 1
+                Return ErrorCode.NoGame
             End If
 
         Catch ex As Exception
             moListener.oDisplay.SetData(msTMUP, msURL, msGame, msEnv, msType, "")
             System.Windows.Forms.Application.DoEvents()
-            Return 2
+            Return ErrorCode.NoURL
         End Try
     End Function
     ' --------------------------------------------------------------------------------
