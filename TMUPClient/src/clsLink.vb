@@ -519,7 +519,7 @@ Friend Class clsLink
 
                 Dim sFOut As String
                 Dim oFOut As FileStream
-                Dim sData() As Byte
+                Dim abyData() As Byte
                 ' Int16 holds any count that Read can return into the 2048-byte buffer.
                 Dim iSize As Int16 = 2048
 
@@ -528,7 +528,7 @@ Friend Class clsLink
                 sFOut = moGame.TypeGet(sType).Path(moGame, sEnv, sUserFile(sType, ""), sfilename)
 
 
-                ReDim sData(iSize - 1)
+                ReDim abyData(iSize - 1)
 
                 If Not Directory.Exists(Path.GetDirectoryName(sFOut)) Then
                     Directory.CreateDirectory(Path.GetDirectoryName(sFOut))
@@ -538,8 +538,8 @@ Friend Class clsLink
                 oFOut = File.Create(sFOut)
 
                 Do
-                    iSize = oZipIS.Read(sData, 0, sData.Length)
-                    If iSize > 0 Then oFOut.Write(sData, 0, iSize)
+                    iSize = oZipIS.Read(abyData, 0, abyData.Length)
+                    If iSize > 0 Then oFOut.Write(abyData, 0, iSize)
                 Loop While iSize > 0
 
                 oFOut.Close()
