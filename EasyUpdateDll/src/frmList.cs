@@ -10,7 +10,7 @@ namespace EasyUpdateDll {
         Download dwnld;
 
         private delegate void SetTextCallback(string text);
-        private delegate void SetMaxCallback(int i);
+        private delegate void SetIntCallback(int i);
 
         public frmList(EasyUpdate e) {
             easy = e;
@@ -116,7 +116,7 @@ namespace EasyUpdateDll {
 
         private void SetMax(int Max) {
             if (this.ProgressStatut.InvokeRequired) {
-                SetMaxCallback d = new SetMaxCallback(SetMax);
+                SetIntCallback d = new SetIntCallback(SetMax);
                 this.Invoke(d, new object[] { Max });
             }
             else {
@@ -126,7 +126,7 @@ namespace EasyUpdateDll {
 
         private void SetVal(int val) {
             if (this.ProgressStatut.InvokeRequired) {
-                SetMaxCallback d = new SetMaxCallback(SetVal);
+                SetIntCallback d = new SetIntCallback(SetVal);
                 this.Invoke(d, new object[] { val });
             }
             else {
