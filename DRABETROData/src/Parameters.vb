@@ -41,8 +41,8 @@ Public Class Parameters
         Try
             oStream = New StreamReader(sFile)
             ' A value containing "=" keeps only the part before the second "=".
-            Dim vx = oStream.ReadLine.Split("=")
-            Me(vx(0)) = vx(1)
+            Dim tsPair = oStream.ReadLine.Split("=")
+            Me(tsPair(0)) = tsPair(1)
             oStream.Close()
             oStream = Nothing
             File.Delete(sFile)

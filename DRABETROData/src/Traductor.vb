@@ -36,8 +36,8 @@ Public Class Traductor
     ''' </summary>
     Public Sub TradForm(ByRef oControl As System.Windows.Forms.Control)
         TradCtrl(oControl)
-        For Each ostub As System.Windows.Forms.Control In oControl.Controls
-            TradForm(ostub)
+        For Each oChild As System.Windows.Forms.Control In oControl.Controls
+            TradForm(oChild)
         Next
     End Sub
 End Class
