@@ -73,30 +73,30 @@ Public Class XmlDb
         ' An empty path reuses the document already loaded.
         Return moXml.SelectNodes(msRoot + "/" + msElem)
     End Function
-    Public Function ReadOne(ByVal sXMLFile As String, ByVal iId As String) As XmlNode
+    Public Function ReadOne(ByVal sXMLFile As String, ByVal sId As String) As XmlNode
         If sXMLFile <> "" Then InitWrite(sXMLFile)
-        ' iId goes inside quotes in the XPath, so it must not contain a single quote.
-        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + iId + "']")
+        ' sId goes inside quotes in the XPath, so it must not contain a single quote.
+        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + sId + "']")
     End Function
-    Public Function ReadTextS(ByVal iId As String) As String
+    Public Function ReadTextS(ByVal sId As String) As String
         ' Throws NullReferenceException when no element has that id.
-        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + iId + "']").InnerText
+        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + sId + "']").InnerText
     End Function
-    Public Function ReadTextS(ByVal iId As String, ByVal sField As String) As String
-        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + iId + "']").SelectSingleNode(sField).InnerText
+    Public Function ReadTextS(ByVal sId As String, ByVal sField As String) As String
+        Return moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + sId + "']").SelectSingleNode(sField).InnerText
     End Function
-    Public Function ReadText(ByVal iId As String) As String
+    Public Function ReadText(ByVal sId As String) As String
         Try
-            Return ReadTextS(iId)
+            Return ReadTextS(sId)
         Catch ex As Exception
-            Return "?? " + iId
+            Return "?? " + sId
         End Try
     End Function
-    Public Function ReadText(ByVal iId As String, ByVal sField As String) As String
+    Public Function ReadText(ByVal sId As String, ByVal sField As String) As String
         Try
-            Return ReadTextS(iId, sField)
+            Return ReadTextS(sId, sField)
         Catch ex As Exception
-            Return "? " + iId + " - " + sField
+            Return "? " + sId + " - " + sField
         End Try
     End Function
     Public Sub DelAll(ByVal sXMLFile As String)
@@ -159,16 +159,16 @@ Public Class XmlDb
         End If
         moUpdateNode = Nothing
     End Sub
-    Public Sub AddOne(ByVal iId As String)
+    Public Sub AddOne(ByVal sId As String)
         Dim oAttr As XmlAttribute = moXml.CreateAttribute("id")
-        oAttr.InnerText = iId
+        oAttr.InnerText = sId
         moUpdateNode.Attributes.SetNamedItem(oAttr)
         ' This does not replace an element with the same id. ReadOne then returns the first match.
         moXml.DocumentElement.AppendChild(moUpdateNode)
         moUpdateNode = Nothing
     End Sub
-    Public Sub DelOne(ByVal iId As String)
-        Dim oNode As XmlNode = moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + iId + "']")
+    Public Sub DelOne(ByVal sId As String)
+        Dim oNode As XmlNode = moXml.SelectSingleNode(msRoot + "/" + msElem + "[@id='" + sId + "']")
         ' Removes only the first match. An unknown id does nothing.
         If Not oNode Is Nothing Then moXml.DocumentElement.RemoveChild(oNode)
     End Sub
