@@ -75,15 +75,15 @@ Public Class clsMap
                 sTag = att.Name
                 Select Case sTag
                     Case "type" 'Type de fichier : map, replay ...
-                        Select Case CType(att.InnerText, String).ToLower
+                        Select Case att.InnerText.ToLower
                             Case "challenge" : miTypeFile = TypeChallenge.ciMap
                             Case "replay" : miTypeFile = TypeChallenge.ciReplay
                             Case Else : miTypeFile = TypeChallenge.ciUnknown
                         End Select
                     Case "version" 'Version du fichier Gbx
-                        msVer = CType(att.InnerText, String)
+                        msVer = att.InnerText
                     Case "exever" 'Version de l'exécutable de TM
-                        msExeVer = CType(att.InnerText, String)
+                        msExeVer = att.InnerText
                 End Select
             Next
 
@@ -95,19 +95,19 @@ Public Class clsMap
                         For Each att In n.Attributes
                             sN2 = att.Name
                             Select Case sN2
-                                Case "uid" : msUID = (CType(att.InnerText, String))
+                                Case "uid" : msUID = att.InnerText
                                     'Le nom utilise des sequences d'echappement url
-                                Case "name" : msName = UrlDecode(CType(att.InnerText, String))
-                                Case "author" : msAuthor = (CType(att.InnerText, String))
+                                Case "name" : msName = UrlDecode(att.InnerText)
+                                Case "author" : msAuthor = att.InnerText
                             End Select
                         Next
                     Case "desc" 'Caractéristique de la map
                         For Each att In n.Attributes
                             sN2 = att.Name
                             Select Case sN2
-                                Case "type" : msType = (CType(att.InnerText, String))
-                                Case "envir" : msEnv = (CType(att.InnerText, String))
-                                Case "mood" : msMood = (CType(att.InnerText, String))
+                                Case "type" : msType = att.InnerText
+                                Case "envir" : msEnv = att.InnerText
+                                Case "mood" : msMood = att.InnerText
                                 ' CType to Integer throws on a non-numeric value, which also skips
                                 ' every later node, including the deps.
                                 Case "nlaps" : miLaps = CType(att.InnerText, Integer)
@@ -132,7 +132,7 @@ Public Class clsMap
                             For Each att In a2.Attributes
                                 sN3 = att.Name
                                 If sN3 = "file" Then
-                                    mDeps.Add(New clsDep(CType(att.InnerText, String), Me))
+                                    mDeps.Add(New clsDep(att.InnerText, Me))
                                 End If
                             Next
                         Next
