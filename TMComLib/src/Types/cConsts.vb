@@ -232,10 +232,7 @@ Namespace Types
         ''' part if that part is rooted.
         ''' </summary>
         Public Function Path(ByRef oGame As Game.TMGame, ByVal sEnv As String, Optional ByVal sUserSubFolder As String = "", Optional ByVal sFile As String = "") As String
-            Dim sOut As String
-
-            sOut = System.IO.Path.Combine(oGame.PathUser, Me.Path(sEnv, sUserSubFolder, sFile))
-            Return sOut
+            Return System.IO.Path.Combine(oGame.PathUser, Me.Path(sEnv, sUserSubFolder, sFile))
         End Function
     End Class
 End Namespace

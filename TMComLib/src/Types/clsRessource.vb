@@ -941,7 +941,7 @@ Public Class clsRessource
     ''' </summary>
     Private Sub SetEnvir(ByVal sEnv As String, ByVal iRate As Rate)
 
-        Dim oSearch As New clsChoix
+        Dim oSearch As clsChoix
         For Each oSearch In moEnvir
             If oSearch.sElem = sEnv Then
                 If oSearch.iRate < iRate Then
