@@ -41,8 +41,8 @@ Public Class Parameters
         Try
             oStream = New StreamReader(sFile)
             ' A value containing "=" keeps only the part before the second "=".
-            Dim tsPair = oStream.ReadLine.Split("=")
-            Me(tsPair(0)) = tsPair(1)
+            Dim sPair = oStream.ReadLine.Split("=")
+            Me(sPair(0)) = sPair(1)
             oStream.Close()
             oStream = Nothing
             File.Delete(sFile)
