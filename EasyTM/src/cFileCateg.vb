@@ -1,4 +1,4 @@
-Imports WELTENEX_STUDIO_DRABETRO.Data
+Imports DRABETRO.Data
 #Region "Structures"
 
 ''' <summary>

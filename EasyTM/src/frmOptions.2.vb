@@ -1,9 +1,8 @@
 Imports DRABETRO.Data
-Imports DRABETRO.Utils
 Imports System.Xml
 
 Imports System.Runtime.InteropServices
-Imports EasyUpdates
+Imports EasyUpdateDll
 Imports Microsoft.Win32
 
 
