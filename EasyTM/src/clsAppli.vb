@@ -60,7 +60,7 @@ Public Class clsAppli
                 End Try
                 ' ToLower is needed because Like compares case-sensitively by default.
                 If sVal.ToLower Like "*.exe" Then sVal = IO.Path.GetDirectoryName(sVal)
-                msFilePath = IO.Path.Combine(CStr(sVal), msExe)
+                msFilePath = IO.Path.Combine(sVal, msExe)
             End If
             IsPresent = IO.File.Exists(msFilePath)
         End Get

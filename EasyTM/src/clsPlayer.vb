@@ -111,7 +111,7 @@ Public Class clsPlayer
             moSound.getLength(vrTot, FMOD.TIMEUNIT.MS)
 
             ' Both values are in milliseconds.
-            Return CInt(vrPos.ToString) >= CInt(vrTot.ToString)
+            Return CInt(vrPos) >= CInt(vrTot)
         Else
             Return True
         End If
@@ -124,7 +124,7 @@ Public Class clsPlayer
 
         If moSound IsNot Nothing Then
             moSound.getLength(vrTot, FMOD.TIMEUNIT.MS)
-            Return CInt(vrTot.ToString)
+            Return CInt(vrTot)
         Else
             Return 0
         End If

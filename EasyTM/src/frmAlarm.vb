@@ -13,7 +13,7 @@ Public Class frmAlarm
     Public Sub New(ByRef oForm As frmMenu, Optional ByVal sName As String = "")
         Me.New()
 
-        moForm = CType(oForm, frmMenu)
+        moForm = oForm
         msName = sName
 
         Toto.InitTrad(moTrad, Me, "Lang_Alarm.xml")

@@ -513,7 +513,7 @@ Public Class frmMenu
         For Each oWeb In oDb.ReadAll(IO.Path.Combine(goPar.Param("DataPath"), "Param\Menu.xml"))
             ' The text is compared with a number, so VB converts it. Non-numeric type text throws,
             ' and nothing here catches it.
-            If CStr(oWeb.SelectSingleNode("type").InnerText) = 2 Then
+            If oWeb.SelectSingleNode("type").InnerText = 2 Then
                 If Not bWeb Then
                     bWeb = True
                     mnuComWeb.DropDownItems.Add(New ToolStripSeparator)
@@ -522,7 +522,7 @@ Public Class frmMenu
                 AddURL(oWeb.SelectSingleNode("name").InnerText, oWeb.SelectSingleNode("location").InnerText, mnuComWeb, My.Resources.ico_web_perso)
             End If
 
-            If CStr(oWeb.SelectSingleNode("type").InnerText) = 3 Then
+            If oWeb.SelectSingleNode("type").InnerText = 3 Then
                 If Not bComp Then
                     bComp = True
                     mnuComCompet.DropDownItems.Add(New ToolStripSeparator)
@@ -598,7 +598,7 @@ Public Class frmMenu
         For Each oItem In oDb.ReadAll(IO.Path.Combine(goPar.Param("DataPath"), "Param\Menu.xml"))
             ' Type 1 entries in Menu.xml are custom apps. Each must have name, location and param
             ' nodes.
-            If CStr(oItem.SelectSingleNode("type").InnerText) = 1 Then
+            If oItem.SelectSingleNode("type").InnerText = 1 Then
                 oApp = New clsAppli(oItem.SelectSingleNode("name").InnerText, _
                                     oItem.SelectSingleNode("location").InnerText, _
                                     oItem.SelectSingleNode("param").InnerText)
@@ -739,7 +739,7 @@ Public Class frmMenu
         msNextRadioName = ""
         oLog.Info("Checking for next Alarm in XML file")
         For Each oXml In oDb.ReadAll(IO.Path.Combine(goPar.Param("DataPath"), "Param\Alarm.xml"))
-            If CStr(oXml.SelectSingleNode("active").InnerText) = "X" Then
+            If oXml.SelectSingleNode("active").InnerText = "X" Then
                 ' The time text is UTC, as frmAlarm stores it; its local time is placed on the
                 ' alarm's next day, a week later when that day is today and the time has passed.
                 dtRadio = Today.AddDays((CDbl(oXml.SelectSingleNode("day").InnerText) - Weekday(Now, FirstDayOfWeek.Monday) + 7) Mod 7) _
