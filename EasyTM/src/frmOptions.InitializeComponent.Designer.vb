@@ -142,7 +142,7 @@ Partial Class frmOptions
         Me.Panel6 = New System.Windows.Forms.Panel
         Me.tabTS = New System.Windows.Forms.TabPage
         Me.LinkLabel7 = New System.Windows.Forms.LinkLabel
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.cmdGoTS = New System.Windows.Forms.Button
         Me.grpTS = New System.Windows.Forms.GroupBox
         Me.txtTSLogin = New System.Windows.Forms.TextBox
         Me.txtTSPwd = New System.Windows.Forms.TextBox
@@ -154,7 +154,7 @@ Partial Class frmOptions
         Me.Label22 = New System.Windows.Forms.Label
         Me.Label20 = New System.Windows.Forms.Label
         Me.Label17 = New System.Windows.Forms.Label
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.cmdResetTS = New System.Windows.Forms.Button
         Me.Label19 = New System.Windows.Forms.Label
         Me.Label18 = New System.Windows.Forms.Label
         Me.Label16 = New System.Windows.Forms.Label
@@ -1500,7 +1500,7 @@ Partial Class frmOptions
         'tabTS
         '
         Me.tabTS.Controls.Add(Me.LinkLabel7)
-        Me.tabTS.Controls.Add(Me.Button2)
+        Me.tabTS.Controls.Add(Me.cmdGoTS)
         Me.tabTS.Controls.Add(Me.grpTS)
         Me.tabTS.Controls.Add(Me.Label16)
         Me.tabTS.Controls.Add(Me.Panel9)
@@ -1523,14 +1523,14 @@ Partial Class frmOptions
         Me.LinkLabel7.Text = "LinkLabel7"
         Me.LinkLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'Button2
+        'cmdGoTS
         '
-        Me.Button2.Location = New System.Drawing.Point(154, 230)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(181, 24)
-        Me.Button2.TabIndex = 97
-        Me.Button2.Tag = "CMD_TS"
-        Me.Button2.Text = "? Go to TS"
+        Me.cmdGoTS.Location = New System.Drawing.Point(154, 230)
+        Me.cmdGoTS.Name = "cmdGoTS"
+        Me.cmdGoTS.Size = New System.Drawing.Size(181, 24)
+        Me.cmdGoTS.TabIndex = 97
+        Me.cmdGoTS.Tag = "CMD_TS"
+        Me.cmdGoTS.Text = "? Go to TS"
         '
         'grpTS
         '
@@ -1544,7 +1544,7 @@ Partial Class frmOptions
         Me.grpTS.Controls.Add(Me.Label22)
         Me.grpTS.Controls.Add(Me.Label20)
         Me.grpTS.Controls.Add(Me.Label17)
-        Me.grpTS.Controls.Add(Me.Button1)
+        Me.grpTS.Controls.Add(Me.cmdResetTS)
         Me.grpTS.Controls.Add(Me.Label19)
         Me.grpTS.Controls.Add(Me.Label18)
         Me.grpTS.Location = New System.Drawing.Point(16, 86)
@@ -1638,14 +1638,14 @@ Partial Class frmOptions
         Me.Label17.Tag = "LBL_TSNICK"
         Me.Label17.Text = "? Nickname"
         '
-        'Button1
+        'cmdResetTS
         '
-        Me.Button1.Location = New System.Drawing.Point(265, 105)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(181, 24)
-        Me.Button1.TabIndex = 96
-        Me.Button1.Tag = "CMD_RESET"
-        Me.Button1.Text = "? Reset"
+        Me.cmdResetTS.Location = New System.Drawing.Point(265, 105)
+        Me.cmdResetTS.Name = "cmdResetTS"
+        Me.cmdResetTS.Size = New System.Drawing.Size(181, 24)
+        Me.cmdResetTS.TabIndex = 96
+        Me.cmdResetTS.Tag = "CMD_RESET"
+        Me.cmdResetTS.Text = "? Reset"
         '
         'Label19
         '

@@ -478,14 +478,14 @@ Partial Public Class frmOptions
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub cmdResetTS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdResetTS.Click
         txtTSServer.Text = "ts.racing-community.example"
         txtTSPort.Text = "8767"
         txtTSChannel.Text = "Trackmania"
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub cmdGoTS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdGoTS.Click
         Try
             Process.Start("http://www.goteamspeak.com")
         Catch ex As Exception
