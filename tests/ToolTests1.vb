@@ -220,7 +220,7 @@ Public Class ToolTests1
         Click(oForm.cmdSuppr, "Yes")
         Assert.Equal("Default|Fast", String.Join("|", oForm.lstConf.Items.Cast(Of ListViewItem).Select(Function(o) o.Text).OrderBy(Function(s) s)))
         Pick("Fast")
-        Click(oForm.Button1)
+        Click(oForm.cmdPlay)
         oForm = New frmSwapper("TMS")
         oForm.Show()
         Pick("Fast")

@@ -18,7 +18,7 @@ Partial Class frmSwapper
     Friend WithEvents cmdSuppr As System.Windows.Forms.Button
     Friend WithEvents cmdRename As System.Windows.Forms.Button
     Friend WithEvents cmdSwap As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdPlay As System.Windows.Forms.Button
     Friend WithEvents ctrlGame As EasyTM.usrGameSelector
     Friend WithEvents lnkHelp As System.Windows.Forms.LinkLabel
 
@@ -37,7 +37,7 @@ Partial Class frmSwapper
         Me.cmdSuppr = New System.Windows.Forms.Button
         Me.cmdRename = New System.Windows.Forms.Button
         Me.cmdSwap = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.cmdPlay = New System.Windows.Forms.Button
         Me.lnkHelp = New System.Windows.Forms.LinkLabel
         Me.ctrlGame = New EasyTM.usrGameSelector
         Me.SuspendLayout()
@@ -105,14 +105,14 @@ Partial Class frmSwapper
         Me.cmdSwap.Tag = "CMD_SWAP"
         Me.cmdSwap.Text = "? Use"
         '
-        'Button1
+        'cmdPlay
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 231)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(232, 22)
-        Me.Button1.TabIndex = 11
-        Me.Button1.Tag = "CMD_PLAY"
-        Me.Button1.Text = "? Play"
+        Me.cmdPlay.Location = New System.Drawing.Point(12, 231)
+        Me.cmdPlay.Name = "cmdPlay"
+        Me.cmdPlay.Size = New System.Drawing.Size(232, 22)
+        Me.cmdPlay.TabIndex = 11
+        Me.cmdPlay.Tag = "CMD_PLAY"
+        Me.cmdPlay.Text = "? Play"
         '
         'lnkHelp
         '
@@ -137,7 +137,7 @@ Partial Class frmSwapper
         Me.ClientSize = New System.Drawing.Size(498, 268)
         Me.Controls.Add(Me.lnkHelp)
         Me.Controls.Add(Me.ctrlGame)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.cmdPlay)
         Me.Controls.Add(Me.cmdSwap)
         Me.Controls.Add(Me.cmdRename)
         Me.Controls.Add(Me.cmdSuppr)

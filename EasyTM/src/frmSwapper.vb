@@ -187,7 +187,7 @@ Public Class frmSwapper
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub cmdPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPlay.Click
 
         'on vérifie qu'on a bien une sélection
         If lstConf.SelectedItems.Count = 0 Then Exit Sub
