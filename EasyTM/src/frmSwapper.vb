@@ -163,7 +163,7 @@ Public Class frmSwapper
         If MsgBox(moTrad.Trad("MSG_SUPPR", lstConf.SelectedItems.Item(0).Text), CType(MsgBoxStyle.Question + MsgBoxStyle.YesNo, MsgBoxStyle)) = MsgBoxResult.Yes Then
             'on supprime le fichier de configuration
             Try
-                IO.File.Delete(IO.Path.Combine(ctrlGame.Selected.PathConf, lstConf.SelectedItems.Item(0).Text & ".SystemConfig.Gbx"))
+                IO.File.Delete(IO.Path.Combine(ctrlGame.Selected.PathConf, lstConf.SelectedItems.Item(0).Text & csExt))
             Catch ex As exception
                 ' A failed delete only shows a message; the list is still reloaded below.
                 MsgBox(moTrad.Trad("MSG_NOSUPPR", lstConf.SelectedItems.Item(0).Text), MsgBoxStyle.Critical)
