@@ -372,7 +372,7 @@ Public Class ToolTests2
             oForm.txtSub.Text = ""
             For Each sItem As String In New String() {"{ENV}", "{AUTHOR}", "{TIME}"}
                 oForm.cboItem.SelectedItem = oForm.cboItem.Items.Cast(Of clsGenItem).First(Function(o) o.ID = sItem)
-                oForm.Button2.PerformClick()
+                oForm.cmdAdd.PerformClick()
             Next
             oForm.chkRecurs.Checked = True
             oForm.chkMove.Checked = True

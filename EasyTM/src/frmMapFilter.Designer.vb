@@ -28,7 +28,7 @@ Partial Class frmMapFilter
         Me.dlgDir = New System.Windows.Forms.FolderBrowserDialog()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.chkMove = New System.Windows.Forms.CheckBox()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.cmdAdd = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtSub = New System.Windows.Forms.TextBox()
@@ -108,7 +108,7 @@ Partial Class frmMapFilter
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.chkMove)
-        Me.GroupBox1.Controls.Add(Me.Button2)
+        Me.GroupBox1.Controls.Add(Me.cmdAdd)
         Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.txtSub)
@@ -137,14 +137,14 @@ Partial Class frmMapFilter
         Me.chkMove.Tag = "CHK_MOVE"
         Me.chkMove.Text = "? Recursive"
         '
-        'Button2
+        'cmdAdd
         '
-        Me.Button2.Location = New System.Drawing.Point(313, 70)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(112, 24)
-        Me.Button2.TabIndex = 17
-        Me.Button2.Tag = "CMD_ADD"
-        Me.Button2.Text = "? Ajouter"
+        Me.cmdAdd.Location = New System.Drawing.Point(313, 70)
+        Me.cmdAdd.Name = "cmdAdd"
+        Me.cmdAdd.Size = New System.Drawing.Size(112, 24)
+        Me.cmdAdd.TabIndex = 17
+        Me.cmdAdd.Tag = "CMD_ADD"
+        Me.cmdAdd.Text = "? Ajouter"
         '
         'Label2
         '
@@ -253,7 +253,7 @@ Partial Class frmMapFilter
     Friend WithEvents cboItem As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
     Friend WithEvents chkMove As System.Windows.Forms.CheckBox
     Friend WithEvents cmdTri As System.Windows.Forms.Button
     Friend WithEvents ctrlGame As EasyTM.usrGameSelector

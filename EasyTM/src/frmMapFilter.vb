@@ -86,7 +86,7 @@ Public Class frmMapFilter
         Me.Refresh()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
         Dim sCtrl As String
 
         Try
