@@ -62,7 +62,7 @@ Partial Class frmManiaCode
         Me.tabExec = New System.Windows.Forms.TabPage
         Me.Label12 = New System.Windows.Forms.Label
         Me.lstRes = New System.Windows.Forms.ListBox
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel
+        Me.lnkFTP = New System.Windows.Forms.LinkLabel
         Me.lblFTP = New System.Windows.Forms.Label
         Me.Label13 = New System.Windows.Forms.Label
         Me.txtFTPSub = New System.Windows.Forms.TextBox
@@ -71,7 +71,7 @@ Partial Class frmManiaCode
         Me.Label6 = New System.Windows.Forms.Label
         Me.cmdNext = New System.Windows.Forms.Button
         Me.cmdBack = New System.Windows.Forms.Button
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel
+        Me.lnkHelp = New System.Windows.Forms.LinkLabel
         Me.lnkLogin = New System.Windows.Forms.LinkLabel
         Me.tabCtrl.SuspendLayout()
         Me.tabFile.SuspendLayout()
@@ -469,7 +469,7 @@ Partial Class frmManiaCode
         '
         Me.tabExec.Controls.Add(Me.Label12)
         Me.tabExec.Controls.Add(Me.lstRes)
-        Me.tabExec.Controls.Add(Me.LinkLabel2)
+        Me.tabExec.Controls.Add(Me.lnkFTP)
         Me.tabExec.Controls.Add(Me.lblFTP)
         Me.tabExec.Controls.Add(Me.Label13)
         Me.tabExec.Controls.Add(Me.txtFTPSub)
@@ -503,16 +503,16 @@ Partial Class frmManiaCode
         Me.lstRes.TabIndex = 22
         Me.lstRes.Visible = False
         '
-        'LinkLabel2
+        'lnkFTP
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(447, 45)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(36, 13)
-        Me.LinkLabel2.TabIndex = 21
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Tag = "LNK_FTP"
-        Me.LinkLabel2.Text = "? FTP"
+        Me.lnkFTP.AutoSize = True
+        Me.lnkFTP.Location = New System.Drawing.Point(447, 45)
+        Me.lnkFTP.Name = "lnkFTP"
+        Me.lnkFTP.Size = New System.Drawing.Size(36, 13)
+        Me.lnkFTP.TabIndex = 21
+        Me.lnkFTP.TabStop = True
+        Me.lnkFTP.Tag = "LNK_FTP"
+        Me.lnkFTP.Text = "? FTP"
         '
         'lblFTP
         '
@@ -591,15 +591,15 @@ Partial Class frmManiaCode
         Me.cmdBack.Text = "? Back"
         Me.cmdBack.UseVisualStyleBackColor = True
         '
-        'LinkLabel1
+        'lnkHelp
         '
-        Me.LinkLabel1.Location = New System.Drawing.Point(12, 411)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(172, 15)
-        Me.LinkLabel1.TabIndex = 35
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "LinkLabel1"
-        Me.LinkLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lnkHelp.Location = New System.Drawing.Point(12, 411)
+        Me.lnkHelp.Name = "lnkHelp"
+        Me.lnkHelp.Size = New System.Drawing.Size(172, 15)
+        Me.lnkHelp.TabIndex = 35
+        Me.lnkHelp.TabStop = True
+        Me.lnkHelp.Text = "lnkHelp"
+        Me.lnkHelp.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkLogin
         '
@@ -617,7 +617,7 @@ Partial Class frmManiaCode
         Me.AllowDrop = True
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(604, 443)
-        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.lnkHelp)
         Me.Controls.Add(Me.cmdBack)
         Me.Controls.Add(Me.cmdNext)
         Me.Controls.Add(Me.tabCtrl)
@@ -682,14 +682,14 @@ Partial Class frmManiaCode
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents cmdMCAdd As System.Windows.Forms.Button
     Friend WithEvents cmdMCDelete As System.Windows.Forms.Button
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkHelp As System.Windows.Forms.LinkLabel
     Friend WithEvents cmdCalc As System.Windows.Forms.Button
     Friend WithEvents cmdGo As System.Windows.Forms.Button
     Friend WithEvents lblFTP As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents txtFTPSub As System.Windows.Forms.TextBox
     Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkFTP As System.Windows.Forms.LinkLabel
     Friend WithEvents ctrlMCItem As EasyTM.usrMCItem
     Friend WithEvents lstFile As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader

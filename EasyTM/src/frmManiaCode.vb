@@ -33,7 +33,7 @@ Public Class frmManiaCode
 
   Private Sub InitForm()
     Call InitTrad(moTrad, Me, "Lang_ManiaCode.xml")
-    Call clsWiki.SetHelp(LinkLabel1, "ManiaCode Wizard")
+    Call clsWiki.SetHelp(lnkHelp, "ManiaCode Wizard")
 
     Me.Panel1.BackgroundImage = Image.FromFile(goListImg("BAN_MANIACODE"))
 
@@ -662,7 +662,7 @@ Public Class frmManiaCode
     End If
   End Sub
 
-  Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+  Private Sub lnkFTP_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkFTP.LinkClicked
     Dim oFrm As Form = Nothing
 
     oFrm = New frmOptions(9)
