@@ -55,7 +55,7 @@ Public Class frmChecker
         End Set
     End Property
 
-    Private Sub frmMapInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChecker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Nothing compares equal to "" in this test, so an unset file skips the display.
         If msFile <> "" Then
             PDisplayMap(msFile)
@@ -208,7 +208,7 @@ Public Class frmChecker
 
             oCurRes = moMap.Dep(elem.Text)
 
-            If oCurRes.Presence(oCurGame) = 2 Then
+            If oCurRes.Presence(oCurGame) = DepPresence.ciCache Then
 
                 If moMap.bIsTMU Then
                     sTarget = Path.Combine(oCurGame.PathUser, oCurRes.sFile)
