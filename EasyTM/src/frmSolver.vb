@@ -81,7 +81,7 @@ Public Class frmSolver
 
     End Sub
 
-    Private Sub frmPuzzle_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSolver_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         InitTree()
         ' Selecting the first contest node raises AfterSelect, which expands it and disables
@@ -304,7 +304,7 @@ Public Class frmSolver
             File.Move(Me.PGetFile(sProfile, sLong, ReplayType.Original), Me.PGetFile(sProfile, sLong, ReplayType.Backup))
         End If
 
-        Dim sUrl As Object
+        Dim sUrl As String
         ' For "Tight Budget" the short name gives "TMC_TightBudget.Replay.Gbx".
         sUrl = "http://www.tm-community.com/puzzles/replays/" & "TMC_" & sShort & ".Replay.Gbx"
         Try
