@@ -306,7 +306,7 @@ Public Class usrRess
         Return True
     End Function
 
-    Private Sub lstCache_Trier( _
+    Private Sub lstRess_Trier( _
            ByVal sender As Object, _
            ByVal e As System.Windows.Forms.ColumnClickEventArgs) _
            Handles lstRess.ColumnClick
@@ -338,10 +338,9 @@ Public Class usrRess
 #Region "DRAG'N DROP"
 
     ''' <summary>
-    ''' Runs on mouse up despite its name, rebuilding the menu for the current selection on each
-    ''' right-button release.
+    ''' Rebuilds the menu for the current selection on each right-button release.
     ''' </summary>
-    Private Sub lstRess_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstRess.MouseUp
+    Private Sub lstRess_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstRess.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Call CreateShortList()
         End If
