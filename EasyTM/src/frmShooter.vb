@@ -14,11 +14,11 @@ Public Class frmShooter
     Private msReplay As String
 
     'Chemin d'accès à internet
-    Private Const msWebURL As String = "http://downloads.example/tm/TmNationsShooter.zip"
+    Private Const csWebURL As String = "http://downloads.example/tm/TmNationsShooter.zip"
 
     Private WithEvents oShooter As New Process
     Private msShootName As String
-    Private msShootDate As DateTime
+    Private mdtShootDate As DateTime
 
 
     Sub New()
@@ -56,11 +56,11 @@ Public Class frmShooter
         Dim oEntry As ZipEntry
         Dim oZip As ZipFile = Nothing
         Try
-            Dim msZipFile As String = IO.Path.Combine(goPar.Param("DataPath"), "Temp\TMShooter.zip")
-            My.Computer.Network.DownloadFile(msWebURL, msZipFile, _
+            Dim sZipFile As String = IO.Path.Combine(goPar.Param("DataPath"), "Temp\TMShooter.zip")
+            My.Computer.Network.DownloadFile(csWebURL, sZipFile, _
                                              "", "", True, 1000, True, _
                                              FileIO.UICancelOption.ThrowException)
-            oZip = New ZipFile(msZipFile)
+            oZip = New ZipFile(sZipFile)
             oEnu = oZip.GetEnumerator()
             While oEnu.MoveNext
                 oEntry = oEnu.Current
@@ -96,11 +96,11 @@ Public Class frmShooter
     End Sub
 
     Private Sub e_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstRep.DragDrop
-        Dim msFile As String
+        Dim sFile As String
         Try
-            For Each msFile In e.Data.GetData(DataFormats.FileDrop)
-                If msFile.ToLower Like "*.replay.gbx" Then
-                    lstRep.Items.Add(New clsGenItem(msFile, IO.Path.GetFileName(msFile)))
+            For Each sFile In e.Data.GetData(DataFormats.FileDrop)
+                If sFile.ToLower Like "*.replay.gbx" Then
+                    lstRep.Items.Add(New clsGenItem(sFile, IO.Path.GetFileName(sFile)))
                 End If
             Next
         Catch ex As Exception
@@ -112,7 +112,7 @@ Public Class frmShooter
         End If
     End Sub
 
-    Private Sub lstRep_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstRep.DoubleClick
+    Private Sub lstRep_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstRep.DoubleClick
         If lstRep.SelectedItems.Count > 0 Then
             lstRep.Items.Remove(lstRep.SelectedItem)
         End If
@@ -130,7 +130,7 @@ Public Class frmShooter
                 cmdShoot.Enabled = False
 
                 msShootName = IO.Path.GetFileNameWithoutExtension(IO.Path.GetFileNameWithoutExtension(lstRep.SelectedItem.ToString))
-                msShootDate = Date.Now
+                mdtShootDate = Date.Now
                 oShoot = CType(lstRep.SelectedItem, clsGenItem)
                 IO.File.Copy(oShoot.ID, msReplay, True)
 
@@ -164,29 +164,29 @@ Public Class frmShooter
 #Region "Fin de tournage"
 
     Private Sub ProcExit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oShooter.Exited
-        Dim msFile As String
-        Dim msVideo As String = ""
+        Dim sFile As String
+        Dim sVideo As String = ""
 
 
-        For Each msFile In IO.Directory.GetFiles(msDirGame, "video*")
-            Dim oFile As New IO.FileInfo(msFile)
-            If oFile.CreationTime >= msShootDate Then
-                msVideo = msFile
+        For Each sFile In IO.Directory.GetFiles(msDirGame, "video*")
+            Dim oFile As New IO.FileInfo(sFile)
+            If oFile.CreationTime >= mdtShootDate Then
+                sVideo = sFile
                 Exit For
             End If
         Next
 
         'Met au bon nom le fichier de vidéo s'il y en a un
-        If msVideo <> "" Then
-            Dim msDest As String
+        If sVideo <> "" Then
+            Dim sDest As String
             If chkRename.Checked Then
-                msDest = IO.Path.Combine(msDirGame, msShootName & IO.Path.GetExtension(msVideo))
-                If IO.File.Exists(msDest) Then IO.File.Delete(msDest)
-                IO.File.Move(msVideo, msDest)
+                sDest = IO.Path.Combine(msDirGame, msShootName & IO.Path.GetExtension(sVideo))
+                If IO.File.Exists(sDest) Then IO.File.Delete(sDest)
+                IO.File.Move(sVideo, sDest)
             Else
-                msDest = msVideo
+                sDest = sVideo
             End If
-            MsgBox(moTrad.Trad("MSG_SHOOTOK", IO.Path.GetFileName(msDest), msDirGame), MsgBoxStyle.Information)
+            MsgBox(moTrad.Trad("MSG_SHOOTOK", IO.Path.GetFileName(sDest), msDirGame), MsgBoxStyle.Information)
         Else
             MsgBox(moTrad.Trad("MSG_SHOOTKO"), vbCritical)
         End If
