@@ -220,18 +220,18 @@ Public Class frmUninstall
 #Region "Ressources"
     Private Sub lvwRess_Trier(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstRess.ColumnClick
         ' Ressources: Tri
-        Static mnSortBright As Integer, mnSortDate As Integer, mnSortName As Integer, mnSortSite As Integer
+        Static mnSortEnv As Integer, mnSortName As Integer, mnSortDate As Integer, mnSortSite As Integer
 
         Select Case e.Column
             Case 1 'Env
-                mnSortBright = IIf(mnSortBright = 0, 1, -mnSortBright)
-                lstRess.ListViewItemSorter = New ListViewItemComparer(1, mnSortBright, "")
+                mnSortEnv = IIf(mnSortEnv = 0, 1, -mnSortEnv)
+                lstRess.ListViewItemSorter = New ListViewItemComparer(1, mnSortEnv, "")
             Case 2 'Nom
-                mnSortDate = IIf(mnSortDate = 0, 1, -mnSortDate)
-                lstRess.ListViewItemSorter = New ListViewItemComparer(2, mnSortDate, "")
-            Case 3 'Date
                 mnSortName = IIf(mnSortName = 0, 1, -mnSortName)
-                lstRess.ListViewItemSorter = New ListViewItemComparer(3, mnSortName, "")
+                lstRess.ListViewItemSorter = New ListViewItemComparer(2, mnSortName, "")
+            Case 3 'Date
+                mnSortDate = IIf(mnSortDate = 0, 1, -mnSortDate)
+                lstRess.ListViewItemSorter = New ListViewItemComparer(3, mnSortDate, "")
             Case 4 'Site
                 mnSortSite = IIf(mnSortSite = 0, 1, -mnSortSite)
                 lstRess.ListViewItemSorter = New ListViewItemComparer(4, mnSortSite, "")
