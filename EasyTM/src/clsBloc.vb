@@ -96,7 +96,7 @@ Public Class clsBloc
             oImg = New clsBlocImage(oNode.SelectSingleNode("name").InnerText, _
             CInt(oNode.SelectSingleNode("width").InnerText), CInt(oNode.SelectSingleNode("height").InnerText), _
             oNode.SelectSingleNode("enc").InnerText, _
-            CBool(oNode.SelectSingleNode("obl").InnerText = "1"))
+            oNode.SelectSingleNode("obl").InnerText = "1")
             moBlocItems.Add(oImg)
         Next
     End Sub

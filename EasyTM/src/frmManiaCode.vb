@@ -57,7 +57,7 @@ Public Class frmManiaCode
     Me.chkNoReg.Checked = (goPar.Param("TMULogin") = "")
     Me.chkNoReg.Enabled = (goPar.Param("TMULogin") <> "")
 
-    Me.lblFTP.Text = CStr(goPar.Param("FTPSrv")) & "/" & CStr(goPar.Param("FTPPath")) & "/"
+    Me.lblFTP.Text = goPar.Param("FTPSrv") & "/" & goPar.Param("FTPPath") & "/"
     Me.ctrlMCItem.Init()
   End Sub
 
@@ -480,7 +480,7 @@ Public Class frmManiaCode
               oNode2 = oDoc.CreateNode(XmlNodeType.Element, "file", "")
               ' The skin target path comes from the TMU type definition and the item's first
               ' environment.
-              oNode2.InnerText = CStr(oTMU.TypeGet(CStr(oFile.Ress.TypeShortList(0))).Path(oFile.Ress.EnvShortList(0), "", oFile.Name))
+              oNode2.InnerText = oTMU.TypeGet(CStr(oFile.Ress.TypeShortList(0))).Path(oFile.Ress.EnvShortList(0), "", oFile.Name)
               oNode.AppendChild(oNode2)
               ' ### Map URL 
               oNode2 = oDoc.CreateNode(XmlNodeType.Element, "url", "")
@@ -573,7 +573,7 @@ Public Class frmManiaCode
       oLog.Info("Registering ManiaLink")
 
       ' # Url of ManiaCode 
-      sURL = CStr(goPar.Param("HTTPPath")) & IIf(txtFTPSub.Text = "", "", "/" & txtFTPSub.Text) & "/" & txtMCName.Text & ".xml"
+      sURL = goPar.Param("HTTPPath") & IIf(txtFTPSub.Text = "", "", "/" & txtFTPSub.Text) & "/" & txtMCName.Text & ".xml"
       ' # Upload Nadeo script 
       sScript = "saveManiaLink.php?manialink={0}&login={1}&ccode={2}&ismaniacode=1&url={3}&copperscost={4}"
       aAnswerSave = RunNadeoScript(String.Format(sScript, txtMCName.Text, goPar.Param("TMULogin"), goPar.Param("TMUCCode"), PURLEncode(sURL), txtPrice.Text)).Split(CChar(";"))
@@ -642,7 +642,7 @@ Public Class frmManiaCode
     Dim sURL As String
     Dim sReturn As String
 
-    sURL = CStr(goPar.Param("HTTPPath")) & IIf(txtFTPSub.Text = "", "", "/" & txtFTPSub.Text) & "/" & txtMCName.Text & ".xml"
+    sURL = goPar.Param("HTTPPath") & IIf(txtFTPSub.Text = "", "", "/" & txtFTPSub.Text) & "/" & txtMCName.Text & ".xml"
     ' Log info 
     oLog.Info("Register {0}", sURL)
     ' The InputBox only shows the URL and confirms. Cancel returns "", and the clipboard always
@@ -671,7 +671,7 @@ Public Class frmManiaCode
     oFrm = Nothing
 
     ' The FTP settings may have changed in the options dialog.
-    Me.lblFTP.Text = CStr(goPar.Param("FTPSrv")) & "/" & CStr(goPar.Param("FTPPath")) & "/"
+    Me.lblFTP.Text = goPar.Param("FTPSrv") & "/" & goPar.Param("FTPPath") & "/"
   End Sub
 
 #End Region

@@ -158,7 +158,7 @@ Public Class frmUploader
             Me.txtLink.Text = moTrad.Trad("NOT_TMUP")
         Else
             ' Placeholders are {0} URL, {1} file name, {2} type, {3} environment.
-            Me.txtLink.Text = CStr(oLF.Format(Me.msURL, sFile, Me.msType, Me.msEnv))
+            Me.txtLink.Text = oLF.Format(Me.msURL, sFile, Me.msType, Me.msEnv)
             Me.cmdCopy_Click(Nothing, Nothing)
         End If
     End Sub
@@ -183,7 +183,7 @@ Friend Class LinkFormat
         Me.mbTMUP = bTMUP
     End Sub
 
-    Public Overloads Function Format(ByVal ParamArray sParams() As String) As Object
+    Public Overloads Function Format(ByVal ParamArray sParams() As String) As String
         Dim sRes As String = String.Format(Me.msFormat, sParams)
         If Me.mbTMUP Then sRes = sRes.Replace("http://", "tmup://")
         Return sRes
