@@ -41,7 +41,7 @@ Partial Class frmManiaCode
         Me.txtMCName = New System.Windows.Forms.TextBox
         Me.Label8 = New System.Windows.Forms.Label
         Me.Label7 = New System.Windows.Forms.Label
-        Me.tabeg = New System.Windows.Forms.TabPage
+        Me.tabReg = New System.Windows.Forms.TabPage
         Me.chkNoReg = New System.Windows.Forms.CheckBox
         Me.cmdCalc = New System.Windows.Forms.Button
         Me.grpBenef = New System.Windows.Forms.GroupBox
@@ -77,7 +77,7 @@ Partial Class frmManiaCode
         Me.tabFile.SuspendLayout()
         Me.tabURL.SuspendLayout()
         Me.tabDetails.SuspendLayout()
-        Me.tabeg.SuspendLayout()
+        Me.tabReg.SuspendLayout()
         Me.grpBenef.SuspendLayout()
         Me.tabIndexPage.SuspendLayout()
         Me.tabExec.SuspendLayout()
@@ -96,7 +96,7 @@ Partial Class frmManiaCode
         Me.tabCtrl.Controls.Add(Me.tabFile)
         Me.tabCtrl.Controls.Add(Me.tabURL)
         Me.tabCtrl.Controls.Add(Me.tabDetails)
-        Me.tabCtrl.Controls.Add(Me.tabeg)
+        Me.tabCtrl.Controls.Add(Me.tabReg)
         Me.tabCtrl.Controls.Add(Me.tabIndexPage)
         Me.tabCtrl.Controls.Add(Me.tabExec)
         Me.tabCtrl.Location = New System.Drawing.Point(12, 81)
@@ -286,22 +286,22 @@ Partial Class frmManiaCode
         Me.Label7.Tag = "LBL_MCNAME"
         Me.Label7.Text = "Label7"
         '
-        'tabeg
+        'tabReg
         '
-        Me.tabeg.Controls.Add(Me.lnkLogin)
-        Me.tabeg.Controls.Add(Me.chkNoReg)
-        Me.tabeg.Controls.Add(Me.cmdCalc)
-        Me.tabeg.Controls.Add(Me.grpBenef)
-        Me.tabeg.Controls.Add(Me.txtPrice)
-        Me.tabeg.Controls.Add(Me.Label9)
-        Me.tabeg.Controls.Add(Me.Label4)
-        Me.tabeg.Location = New System.Drawing.Point(4, 22)
-        Me.tabeg.Name = "tabeg"
-        Me.tabeg.Size = New System.Drawing.Size(572, 294)
-        Me.tabeg.TabIndex = 3
-        Me.tabeg.Tag = "TAB_REGISTER"
-        Me.tabeg.Text = "? register"
-        Me.tabeg.UseVisualStyleBackColor = True
+        Me.tabReg.Controls.Add(Me.lnkLogin)
+        Me.tabReg.Controls.Add(Me.chkNoReg)
+        Me.tabReg.Controls.Add(Me.cmdCalc)
+        Me.tabReg.Controls.Add(Me.grpBenef)
+        Me.tabReg.Controls.Add(Me.txtPrice)
+        Me.tabReg.Controls.Add(Me.Label9)
+        Me.tabReg.Controls.Add(Me.Label4)
+        Me.tabReg.Location = New System.Drawing.Point(4, 22)
+        Me.tabReg.Name = "tabReg"
+        Me.tabReg.Size = New System.Drawing.Size(572, 294)
+        Me.tabReg.TabIndex = 3
+        Me.tabReg.Tag = "TAB_REGISTER"
+        Me.tabReg.Text = "? register"
+        Me.tabReg.UseVisualStyleBackColor = True
         '
         'chkNoReg
         '
@@ -635,8 +635,8 @@ Partial Class frmManiaCode
         Me.tabURL.PerformLayout()
         Me.tabDetails.ResumeLayout(False)
         Me.tabDetails.PerformLayout()
-        Me.tabeg.ResumeLayout(False)
-        Me.tabeg.PerformLayout()
+        Me.tabReg.ResumeLayout(False)
+        Me.tabReg.PerformLayout()
         Me.grpBenef.ResumeLayout(False)
         Me.grpBenef.PerformLayout()
         Me.tabIndexPage.ResumeLayout(False)
@@ -651,7 +651,7 @@ Partial Class frmManiaCode
     Friend WithEvents tabFile As System.Windows.Forms.TabPage
     Friend WithEvents tabURL As System.Windows.Forms.TabPage
     Friend WithEvents tabDetails As System.Windows.Forms.TabPage
-    Friend WithEvents tabeg As System.Windows.Forms.TabPage
+    Friend WithEvents tabReg As System.Windows.Forms.TabPage
     Friend WithEvents tabIndexPage As System.Windows.Forms.TabPage
     Friend WithEvents tabExec As System.Windows.Forms.TabPage
     Friend WithEvents cmdNext As System.Windows.Forms.Button
