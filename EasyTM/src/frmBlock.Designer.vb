@@ -22,7 +22,7 @@ Partial Class frmBlock
     Friend WithEvents cmdZip As System.Windows.Forms.Button
     Friend WithEvents chkInstall As System.Windows.Forms.CheckBox
     Friend WithEvents chkUpload As System.Windows.Forms.CheckBox
-    Friend WithEvents lblShooter As System.Windows.Forms.Label
+    Friend WithEvents lblDrag As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents colHaut As System.Windows.Forms.ColumnHeader
@@ -46,7 +46,7 @@ Partial Class frmBlock
         Me.cmdZip = New System.Windows.Forms.Button
         Me.chkInstall = New System.Windows.Forms.CheckBox
         Me.chkUpload = New System.Windows.Forms.CheckBox
-        Me.lblShooter = New System.Windows.Forms.Label
+        Me.lblDrag = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.SuspendLayout()
@@ -146,15 +146,15 @@ Partial Class frmBlock
         Me.chkUpload.Text = "? Upload"
         Me.chkUpload.UseVisualStyleBackColor = True
         '
-        'lblShooter
+        'lblDrag
         '
-        Me.lblShooter.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lblShooter.Location = New System.Drawing.Point(12, 140)
-        Me.lblShooter.Name = "lblShooter"
-        Me.lblShooter.Size = New System.Drawing.Size(580, 16)
-        Me.lblShooter.TabIndex = 34
-        Me.lblShooter.Tag = "LBL_DRAG"
-        Me.lblShooter.Text = "? Drap && &drop"
+        Me.lblDrag.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblDrag.Location = New System.Drawing.Point(12, 140)
+        Me.lblDrag.Name = "lblDrag"
+        Me.lblDrag.Size = New System.Drawing.Size(580, 16)
+        Me.lblDrag.TabIndex = 34
+        Me.lblDrag.Tag = "LBL_DRAG"
+        Me.lblDrag.Text = "? Drap && &drop"
         '
         'Label1
         '
@@ -184,7 +184,7 @@ Partial Class frmBlock
         Me.ClientSize = New System.Drawing.Size(608, 310)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.lblShooter)
+        Me.Controls.Add(Me.lblDrag)
         Me.Controls.Add(Me.chkUpload)
         Me.Controls.Add(Me.chkInstall)
         Me.Controls.Add(Me.cmdZip)
