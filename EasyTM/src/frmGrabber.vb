@@ -44,7 +44,7 @@ Public Class frmGrabber
 #End Region
 
 #Region "Change Game"
-    Private Sub cboGames_SelectedIndexChanged(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
+    Private Sub ctrlGame_eChangeGame(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
         Me.PDisplay()
     End Sub
 #End Region

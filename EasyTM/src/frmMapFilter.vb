@@ -39,12 +39,12 @@ Public Class frmMapFilter
 
         ' Fills both paths for the initially selected game. Any error, such as no game being
         ' selected, leaves the boxes unchanged.
-        cboGames_SelectedIndexChanged(Nothing)
+        ctrlGame_eChangeGame(Nothing)
 
         clsWiki.SetHelp(lnkHelp, Me.Text)
     End Sub
 
-    Private Sub cboGames_SelectedIndexChanged(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
+    Private Sub ctrlGame_eChangeGame(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
         Dim sPath As String
 
         Try

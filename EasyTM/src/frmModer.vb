@@ -63,7 +63,7 @@ Public Class frmModer
     End Sub
 
 
-    Private Sub cboGames_SelectedIndexChanged(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
+    Private Sub ctrlGame_eChangeGame(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
         InitConf()
     End Sub
 

@@ -78,7 +78,7 @@ Public Class frmSaver
     ''' <summary>
     ''' Evènement au click pour changer le jeu dans la liste
     ''' </summary>
-    Private Sub cboGames_SelectedIndexChanged(ByRef oGame As TMGame) Handles ctrlGame.eChangeGame
+    Private Sub ctrlGame_eChangeGame(ByRef oGame As TMGame) Handles ctrlGame.eChangeGame
         Me.PInitConf(goPar.Param("BackupPath"), Me.lstConf, "")
     End Sub
 

@@ -79,7 +79,7 @@ Public Class frmSwapper
     ''' <summary>
     ''' Each game has its own configurations, so the list is rebuilt.
     ''' </summary>
-    Private Sub cboGames_SelectedIndexChanged(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
+    Private Sub ctrlGame_eChangeGame(ByRef oGame As TMComLib.Game.TMGame) Handles ctrlGame.eChangeGame
         PInitConf(lstConf, csDef)
     End Sub
 
