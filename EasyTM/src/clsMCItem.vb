@@ -3,7 +3,7 @@ Imports System.Math
 Imports System.Reflection.Emit
 Imports System.Text.Encoding
 
-Imports DRABETROLibrary.Data
+Imports DRABETRO.Data
 Imports TMComLib.Types
 
 Imports TMComLib
