@@ -178,22 +178,22 @@ Public Class usrRess
     ''' either is offered only when the row has more than one code.
     ''' </summary>
     Private Sub CreateShortList()
-        Dim oShortType As String, oShortEnv As String, oSubMenu As ToolStripMenuItem
+        Dim sShortType As String, sShortEnv As String, oSubMenu As ToolStripMenuItem
         If Me.lstRess.SelectedItems.Count > 0 Then
             Me.mnuShortList.Items.Clear()
 
             ' Splitting an empty column gives one element, so an empty column offers nothing.
             If Me.lstRess.SelectedItems(0).SubItems(5).Text.Split(" "c).Length > 1 Then
-                For Each oShortType In Me.lstRess.SelectedItems(0).SubItems(5).Text.Split(" "c)
-                    oSubMenu = New ToolStripMenuItem(goTrad.Trad("TYPE_" & oShortType), Nothing, AddressOf SelType)
-                    oSubMenu.Tag = oShortType
+                For Each sShortType In Me.lstRess.SelectedItems(0).SubItems(5).Text.Split(" "c)
+                    oSubMenu = New ToolStripMenuItem(goTrad.Trad("TYPE_" & sShortType), Nothing, AddressOf SelType)
+                    oSubMenu.Tag = sShortType
                     Me.mnuShortList.Items.Add(oSubMenu)
                 Next
                 Me.mnuShortList.Items.Add(New ToolStripSeparator)
             ElseIf Me.lstRess.SelectedItems(0).SubItems(6).Text.Split(" "c).Length > 1 Then
-                For Each oShortEnv In Me.lstRess.SelectedItems(0).SubItems(6).Text.Split(" "c)
-                    oSubMenu = New ToolStripMenuItem(goTrad.Trad("ENV_" & oShortEnv), Nothing, AddressOf SelEnv)
-                    oSubMenu.Tag = oShortEnv
+                For Each sShortEnv In Me.lstRess.SelectedItems(0).SubItems(6).Text.Split(" "c)
+                    oSubMenu = New ToolStripMenuItem(goTrad.Trad("ENV_" & sShortEnv), Nothing, AddressOf SelEnv)
+                    oSubMenu.Tag = sShortEnv
                     Me.mnuShortList.Items.Add(oSubMenu)
                 Next
                 Me.mnuShortList.Items.Add(New ToolStripSeparator)
