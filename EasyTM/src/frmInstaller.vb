@@ -60,7 +60,7 @@ Public Class frmInstaller
         Me.lstRess.bFavorTMU = Me.chkTMU.Checked
     End Sub
 
-    Private Sub cmdCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTrtSel.Click, cmdTrtFull.Click
+    Private Sub cmdTrt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTrtSel.Click, cmdTrtFull.Click
         Select Case Me.msTag
             Case "INSTALL"
                 Me.lstRess.Install("File Installer", sender Is Me.cmdTrtFull)

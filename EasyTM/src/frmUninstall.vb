@@ -218,7 +218,7 @@ Public Class frmUninstall
 #End Region
 
 #Region "Ressources"
-    Private Sub lvwRess_Trier(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstRess.ColumnClick
+    Private Sub lstRess_Trier(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstRess.ColumnClick
         ' Ressources: Tri
         Static mnSortEnv As Integer, mnSortName As Integer, mnSortDate As Integer, mnSortSite As Integer
 
