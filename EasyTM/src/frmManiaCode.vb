@@ -368,7 +368,7 @@ Public Class frmManiaCode
       oFile = CType(oItem.Tag, clsMCItem)
       ' Only Mode 1 items are uploaded. Once the user answers No after a failure, bTest stays
       ' False, the remaining files are only logged as skipped, and the step returns False.
-      If (oFile.Mode = 1) And bTest Then
+      If (oFile.Mode = eModeLocation.Disque) And bTest Then
         'Fichier à uploader
         Try
           Me.PUpload(oFile.FullPath, msFTP & "/" & oFile.Name)
@@ -429,7 +429,7 @@ Public Class frmManiaCode
       For Each oItem In Me.lstFile.Items
         oFile = CType(oItem.Tag, clsMCItem)
         ' ## Only add files in nadeo collection 
-        If oFile.Mode = 3 Then
+        If oFile.Mode = eModeLocation.VaPasFaireLeCon Then
           ' ## Do not send files besides nadeo collections 
         Else
           ' Only the first short type of the resource decides the instruction, and unknown types
