@@ -255,20 +255,20 @@ Public Class frmChecker
             Dim oCurgame As TMGame = CType(goGames(TMUP.Tools.GetGameFromEnv(sEnv, IIf(moMap.bIsTMU, 1, 0))), TMGame)
             ' Only the file name of sTarget is kept. The folder comes from the type's path and
             ' sUserFile.
-            Dim sDestDir As String = Path.Combine(oCurgame.TypeGet(sType).Path(oCurgame, sEnv, "", ""), sUserFile(sType, Path.GetFileName(sTarget)))
+            Dim sDest As String = Path.Combine(oCurgame.TypeGet(sType).Path(oCurgame, sEnv, "", ""), sUserFile(sType, Path.GetFileName(sTarget)))
 
-            If Not Directory.Exists(Path.GetDirectoryName(sDestDir)) Then Directory.CreateDirectory(Path.GetDirectoryName(sDestDir))
+            If Not Directory.Exists(Path.GetDirectoryName(sDest)) Then Directory.CreateDirectory(Path.GetDirectoryName(sDest))
 
-            File.Copy(sSource, sDestDir, True)
+            File.Copy(sSource, sDest, True)
             If oCurgame.TypeGet(sType).UseLocator Then
                 ' The locator file is copied only for types that use one, and only if it sits
                 ' beside the cached file.
                 If File.Exists(sSource & ".loc") Then
-                    File.Copy(sSource & ".loc", sDestDir & ".loc", True)
+                    File.Copy(sSource & ".loc", sDest & ".loc", True)
                 End If
             End If
             ' Logged only after the copy has succeeded.
-            LogEntry(sType, sEnv, sDestDir, "Map'O'Checker", IIf(moMap.bIsTMU, 1, 0))
+            LogEntry(sType, sEnv, sDest, "Map'O'Checker", IIf(moMap.bIsTMU, 1, 0))
 
             Return True
 
