@@ -230,7 +230,7 @@ Public Class frmManiaCode
     End If
   End Sub
 
-  Private Sub RecalculateCoppers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
+  Private Sub cmdCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
     PCheckPrice()
   End Sub
 
