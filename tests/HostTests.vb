@@ -55,10 +55,10 @@ Public Class HostTests
     <Fact>
     Public Sub GroupJoinedAndLeft()
         moWeb = StartWeb()
-        Toto.goPar("TMULogin") = "player1"
-        Toto.goPar("TMUCCode") = "CODE1234"
-        Assert.True(Toto.RegisterEasyTMGroup(True))
-        Assert.True(Toto.RegisterEasyTMGroup(False))
+        AppGlobals.goPar("TMULogin") = "player1"
+        AppGlobals.goPar("TMUCCode") = "CODE1234"
+        Assert.True(AppGlobals.RegisterEasyTMGroup(True))
+        Assert.True(AppGlobals.RegisterEasyTMGroup(False))
     End Sub
 
     <Fact>
@@ -96,8 +96,8 @@ Public Class HostTests
     <Fact>
     Public Sub GameAndLauncherStartedWithConfigAfterSetIP()
         Using oMenu As frmMenu = NewMenu()
-            Toto.goPar("ModIP") = "1"
-            Dim sGame As String = Toto.goGames("TMS").PathGame
+            AppGlobals.goPar("ModIP") = "1"
+            Dim sGame As String = AppGlobals.goGames("TMS").PathGame
             Dim sLog As String = Path.Combine(sGame, "started.log")
             File.Delete(sLog)
             File.WriteAllText(Path.Combine(sGame, "Default.SystemConfig.Gbx"), "Stand-in" & vbLf & "192.0.2.1:2350" & vbLf)
@@ -117,7 +117,7 @@ Public Class HostTests
         Using oMenu As frmMenu = NewMenu()
             Assert.Equal("http://web.example/", Item(oMenu.mnuComWeb, "MyWeb").Tag)
             Assert.Equal("http://cup.example/", Item(oMenu.mnuComCompet, "MyCup").Tag)
-            Assert.Equal(Toto.goGames("TMS").TmWebSite(False), oMenu.mnuTMSGame.DropDownItems.Cast(Of ToolStripItem).First(Function(o) Convert.ToString(o.Tag).StartsWith("http")).Tag)
+            Assert.Equal(AppGlobals.goGames("TMS").TmWebSite(False), oMenu.mnuTMSGame.DropDownItems.Cast(Of ToolStripItem).First(Function(o) Convert.ToString(o.Tag).StartsWith("http")).Tag)
         End Using
     End Sub
 
@@ -160,7 +160,7 @@ Public Class HostTests
         Try
             Using oMenu As frmMenu = NewMenu()
                 oMenu.mnuWikiChkFull.PerformClick()
-                Assert.Equal("2", Toto.goPar("WikiSearch"))
+                Assert.Equal("2", AppGlobals.goPar("WikiSearch"))
                 Assert.False(oMenu.mnuWikiChkTitle.Checked)
                 oMenu.SysMenu.Show(New Drawing.Point(50, 50))
                 Dim oBox As Drawing.Point = oMenu.txtToolWiki.TextBox.PointToScreen(New Drawing.Point(10, 5))
@@ -203,7 +203,7 @@ Public Class HostTests
     Public Sub UpdateCheckFailsWithoutServer()
         TestProgram.Start()
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", FreePort())
-        Assert.Equal(2, Toto.InitUpdate())
+        Assert.Equal(2, AppGlobals.InitUpdate())
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -211,8 +211,8 @@ Public Class HostTests
         If moWeb IsNot Nothing Then moWeb.Kill() : moWeb.WaitForExit()
         File.Delete(msMenuXml)
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Classes\teamspeak", False)
-        Toto.goPar("ProxyIP") = ""
-        Toto.goPar("TMULogin") = ""
+        AppGlobals.goPar("ProxyIP") = ""
+        AppGlobals.goPar("TMULogin") = ""
         WebRequest.DefaultWebProxy = moProxy
     End Sub
 End Class

@@ -35,7 +35,7 @@ Public Class SlipTests
     Public Sub PuzzleReplayDownloadedAndInstalled()
         TestProgram.Start("TMS")
         moProcs.Add(StartWeb())
-        Dim oGame As TMGame = Toto.goGames("TMS")
+        Dim oGame As TMGame = AppGlobals.goGames("TMS")
         File.WriteAllText(Path.Combine(oGame.PathUser, "Profiles", "Solver.Profile.Gbx"), "profile")
         Dim sReplay As String = Path.Combine(oGame.PathUser, "Tracks", "Replays", "Autosaves", "Solver_Tight Budget.Replay.")
         File.Delete(sReplay & "txt") : File.Delete(sReplay & "bak")
@@ -54,9 +54,9 @@ Public Class SlipTests
     Public Sub ShooterDownloaded()
         TestProgram.Start("TMN")
         moProcs.Add(StartWeb())
-        Dim sShooter As String = Path.Combine(Toto.goGames("TMN").PathGame, "TmNationsShooter.exe")
+        Dim sShooter As String = Path.Combine(AppGlobals.goGames("TMN").PathGame, "TmNationsShooter.exe")
         File.Delete(sShooter)
-        Using oForm As New frmShooter(Toto.goGames("TMN"))
+        Using oForm As New frmShooter(AppGlobals.goGames("TMN"))
             Assert.False(oForm.cmdShoot.Enabled)
             Handler(oForm, "cmdChange_Click")
             Assert.True(oForm.cmdShoot.Enabled)
@@ -67,9 +67,9 @@ Public Class SlipTests
     <Fact>
     Public Sub VideosShotOneAfterTheOtherAndRenamed()
         TestProgram.Start("TMN")
-        Dim sGame As String = Toto.goGames("TMN").PathGame
+        Dim sGame As String = AppGlobals.goGames("TMN").PathGame
         moTimer.Interval = 500
-        Using oForm As New frmShooter(Toto.goGames("TMN"))
+        Using oForm As New frmShooter(AppGlobals.goGames("TMN"))
             oForm.Show()
             oForm.chkRename.Checked = True
             For Each sName As String In New String() {"Shot", "Shot2"}
@@ -95,9 +95,9 @@ Public Class SlipTests
         File.Delete(Path.Combine(sFtp, "maps", "Up.Replay.Gbx"))
         Dim sFile As String = Path.Combine(TestProgram.sGames, "Up.Replay.Gbx")
         File.WriteAllText(sFile, "upload")
-        Toto.goPar("FTPSrv") = "127.0.0.1:" & StartServer("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p {0} -w -d """ & sFtp & """ -u up -P pw")
-        Toto.goPar("FTPPath") = "maps" : Toto.goPar("FTPUser") = "up" : Toto.goPar("FTPPwd") = "pw"
-        Toto.goPar("HTTPPath") = "files.example/maps"
+        AppGlobals.goPar("FTPSrv") = "127.0.0.1:" & StartServer("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p {0} -w -d """ & sFtp & """ -u up -P pw")
+        AppGlobals.goPar("FTPPath") = "maps" : AppGlobals.goPar("FTPUser") = "up" : AppGlobals.goPar("FTPPwd") = "pw"
+        AppGlobals.goPar("HTTPPath") = "files.example/maps"
         Using oForm As New frmUploader()
             oForm.chkAuto.Checked = False
             oForm.cboFormat.SelectedIndex = 0
@@ -120,7 +120,7 @@ Public Class SlipTests
         TestProgram.Start("TMN")
         Dim sRadio As String = Path.Combine(TestProgram.sGames, "Radio", "Radio.exe")
         Directory.CreateDirectory(Path.GetDirectoryName(sRadio))
-        File.Copy(Path.Combine(Toto.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
+        File.Copy(Path.Combine(AppGlobals.goGames("TMN").PathGame, "TmNations.exe"), sRadio, True)
         File.Delete(Path.Combine(TestProgram.sGames, "Radio", "started.log"))
         File.WriteAllText(Path.Combine(TestProgram.sData, "Param_Splash.ini"), "Splash=0")
         Dim sTZ As String = Environment.GetEnvironmentVariable("TZ")
@@ -190,7 +190,7 @@ Public Class SlipTests
             oProc.Kill()
             oProc.WaitForExit()
         Next
-        Toto.goPar("ProxyIP") = ""
+        AppGlobals.goPar("ProxyIP") = ""
         WebRequest.DefaultWebProxy = moProxy
     End Sub
 End Class

@@ -76,17 +76,17 @@ Public Class StartTests
     Public Sub ParametersFromXmlAndIniFiles()
         File.WriteAllText(msFiles(0), "<params><param id=""Fast"">0</param><param id=""TMULogin"">fromxml</param></params>")
         Ini("TMULogin", "fromini")
-        Toto.InitParams(Application.StartupPath, TestProgram.sData)
-        Assert.Equal("0", Toto.goPar("Fast"))
-        Assert.Equal("fromini", Toto.goPar("TMULogin"))
+        AppGlobals.InitParams(Application.StartupPath, TestProgram.sData)
+        Assert.Equal("0", AppGlobals.goPar("Fast"))
+        Assert.Equal("fromini", AppGlobals.goPar("TMULogin"))
         Assert.False(File.Exists(Path.Combine(TestProgram.sData, "Param_TMULogin.ini")))
     End Sub
 
     <Fact>
     Public Sub SkinListsItsImages()
-        Toto.InitSkin()
-        Assert.Contains("BAN_MENU", Toto.goListImg.Keys.Cast(Of String))
-        Assert.All(Toto.goListImg.Values.Cast(Of String), Sub(s) Assert.True(File.Exists(s), s))
+        AppGlobals.InitSkin()
+        Assert.Contains("BAN_MENU", AppGlobals.goListImg.Keys.Cast(Of String))
+        Assert.All(AppGlobals.goListImg.Values.Cast(Of String), Sub(s) Assert.True(File.Exists(s), s))
     End Sub
 
     <Fact>
@@ -94,7 +94,7 @@ Public Class StartTests
         Using oMenu As frmMenu = NewMenu("TMS")
             Assert.DoesNotContain(Items(oMenu.SysMenu.Items), Function(o) (o.Text & o.ToolTipText).Contains("??"))
             Assert.DoesNotContain("??", oMenu.SysIcon.BalloonTipText)
-            Assert.Contains(" - " & Toto.goGames("TMS").NameLong, oMenu.SysIcon.BalloonTipText)
+            Assert.Contains(" - " & AppGlobals.goGames("TMS").NameLong, oMenu.SysIcon.BalloonTipText)
         End Using
     End Sub
 
@@ -132,7 +132,7 @@ Public Class StartTests
     <InlineData("mnuCredit_Click", "mnuCredit", "frmSplash")>
     Public Sub ToolWindowOpensWithBannerAndTexts(ByVal sHandler As String, ByVal sItem As String, ByVal sForm As String)
         Using oMenu As frmMenu = NewMenu("TMS", "TMN", "TMU")
-            File.WriteAllText(Path.Combine(Toto.goGames("TMS").PathUser, "Profiles", "Player.Profile.Gbx"), "")
+            File.WriteAllText(Path.Combine(AppGlobals.goGames("TMS").PathUser, "Profiles", "Player.Profile.Gbx"), "")
             Dim sName As String = Nothing, bImage As Boolean, sUntranslated() As String = Nothing
             mfCheck = Sub(oForm)
                           sName = oForm.Name
@@ -163,8 +163,8 @@ Public Class StartTests
         End Using
         ' The closed form has disposed its menu and search box: End runs no finalizer of theirs.
         Assert.True(oMenu.SysMenu.IsDisposed And oMenu.txtToolWiki.IsDisposed)
-        Toto.InitParams(Application.StartupPath, TestProgram.sData)
-        Assert.Equal("2", Toto.goPar("WikiSearch"))
+        AppGlobals.InitParams(Application.StartupPath, TestProgram.sData)
+        Assert.Equal("2", AppGlobals.goPar("WikiSearch"))
     End Sub
 
     <Fact>
@@ -196,8 +196,8 @@ Public Class StartTests
             File.Delete(sFile)
         Next
         WebRequest.DefaultWebProxy = moProxy
-        Toto.goPar("TMULogin") = ""
-        Toto.goPar("ProxyIP") = ""
-        Toto.goPar("RegisterGroup") = "1"
+        AppGlobals.goPar("TMULogin") = ""
+        AppGlobals.goPar("ProxyIP") = ""
+        AppGlobals.goPar("RegisterGroup") = "1"
     End Sub
 End Class

@@ -47,8 +47,8 @@ Public Class TMUPClientTests
 
     Public Sub New()
         TestProgram.Start("TMS")
-        Toto.goPar("Fast") = "0"
-        msUser = CType(Toto.goGames("TMS"), TMGame).PathUser
+        AppGlobals.goPar("Fast") = "0"
+        msUser = CType(AppGlobals.goGames("TMS"), TMGame).PathUser
         Directory.CreateDirectory(msWeb)
         msHost = "tmup://127.0.0.1:" & FreePort() & "/"
         moServer.Prefixes.Add(msHost.Replace("tmup:", "http:"))
@@ -77,7 +77,7 @@ Public Class TMUPClientTests
 
     Private Function Run(ByVal oDisplay As FakeDisplay, ByVal ParamArray sLinks() As String) As FakeDisplay
         For Each sLink As String In sLinks
-            Toto.PWriteURLtoFile(msHost & sLink)
+            AppGlobals.PWriteURLtoFile(msHost & sLink)
             Thread.Sleep(20)
         Next
         Dim oListener As New clsListener(oDisplay, True)
@@ -125,11 +125,11 @@ Public Class TMUPClientTests
         File.WriteAllText(Path.Combine(msWeb, msId & ".txt"), "<playlist><challenge><file>Campaigns\Race\A\B.Challenge.Gbx</file></challenge>" &
             "<challenge><file>Challenges\X\Y.Challenge.Gbx</file></challenge><challenge><file>Other\Z.Gbx</file></challenge></playlist>")
         ' Each path takes its own folder: maps under Challenges, campaign tracks under Campaigns.
-        Toto.goPar("FolderMap") = "MyTracks" : Toto.goPar("FolderCamp") = "MyCamps"
+        AppGlobals.goPar("FolderMap") = "MyTracks" : AppGlobals.goPar("FolderCamp") = "MyCamps"
         Try
             Run(New FakeDisplay, msId & ".txt|MATCH|BAY")
         Finally
-            Toto.goPar("FolderMap") = "EasyTM" : Toto.goPar("FolderCamp") = "EasyTM"
+            AppGlobals.goPar("FolderMap") = "EasyTM" : AppGlobals.goPar("FolderCamp") = "EasyTM"
         End Try
         Dim sMatch As String = File.ReadAllText(Path.Combine(msUser, "Tracks", "MatchSettings", msId & ".txt"))
         Assert.Contains("<file>Campaigns\Downloaded\MyCamps\A\B.Challenge.Gbx</file>", sMatch)

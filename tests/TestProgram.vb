@@ -25,14 +25,14 @@ Friend Module TestProgram
             For Each sDir As String In New String() {"Backup", "TMUP", "Temp", "Log", "Video", "Param", "Music"}
                 Directory.CreateDirectory(Path.Combine(sData, sDir))
             Next
-            Toto.InitParams(Application.StartupPath, sData)
-            Toto.InitSkin()
-            Toto.goTrad = New Traductor(Path.Combine(Application.StartupPath, "Interface", "Lang_English", "Lang_Global.xml"))
+            AppGlobals.InitParams(Application.StartupPath, sData)
+            AppGlobals.InitSkin()
+            AppGlobals.goTrad = New Traductor(Path.Combine(Application.StartupPath, "Interface", "Lang_English", "Lang_Global.xml"))
         End If
         For Each sCode As String In sCodes
-            Toto.goPar(sCode & "Path") = Path.Combine(sGames, sCode)
+            AppGlobals.goPar(sCode & "Path") = Path.Combine(sGames, sCode)
         Next
-        Toto.InitGames()
+        AppGlobals.InitGames()
         mbStarted = True
     End Sub
 
@@ -80,9 +80,9 @@ Friend Module TestProgram
         Dim iPort As Integer = FreePort()
         StartWeb = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(sRoot, "stubs", "WebStub", "bin", "Debug", "WebStub.exe"), iPort, Path.Combine(sRoot, "stubs", "web"))) With {.UseShellExecute = False})
         WaitFor(Function() Listening(iPort))
-        Toto.goPar("ProxyIP") = "127.0.0.1"
-        Toto.goPar("ProxyPort") = iPort
-        Toto.InitProxy()
+        AppGlobals.goPar("ProxyIP") = "127.0.0.1"
+        AppGlobals.goPar("ProxyPort") = iPort
+        AppGlobals.InitProxy()
     End Function
 
     ''' <summary>

@@ -21,7 +21,7 @@ Public Class ToolTests2
     Public Sub New()
         TestProgram.Start("TMS")
         TMComLib.TMUP.Tools.UnitedSupport = False
-        moGame = CType(Toto.goGames("TMS"), TMGame)
+        moGame = CType(AppGlobals.goGames("TMS"), TMGame)
         Directory.CreateDirectory(msDir)
     End Sub
 
@@ -319,11 +319,11 @@ Public Class ToolTests2
             CallPrivate(oForm, "lstRess_Sel", oForm.lstRess, EventArgs.Empty)
             Assert.True(oForm.mnuRessUpdate.Enabled)
             Directory.CreateDirectory(Path.Combine(msDir, "TMUP"))
-            Toto.goPar("DataPath") = msDir
+            AppGlobals.goPar("DataPath") = msDir
             Try
                 oForm.mnuRessUpdate.PerformClick()
             Finally
-                Toto.goPar("DataPath") = TestProgram.sData
+                AppGlobals.goPar("DataPath") = TestProgram.sData
             End Try
             Dim sQueued As String = File.ReadAllText(Directory.GetFiles(Path.Combine(msDir, "TMUP"), "*.tmup").Single)
             Assert.Equal("tmup://host.example/k.Challenge.Gbx|MAP|BAY", HttpUtility.UrlDecode(sQueued))
@@ -339,7 +339,7 @@ Public Class ToolTests2
     <Fact>
     Public Sub TmupManagerListIsEmptiedWhenTheGameChanges()
         TestProgram.Start("TMU")
-        Dim oTms As TMGame = CType(Toto.goGames("TMS"), TMGame), oTmu As TMGame = CType(Toto.goGames("TMU"), TMGame)
+        Dim oTms As TMGame = CType(AppGlobals.goGames("TMS"), TMGame), oTmu As TMGame = CType(AppGlobals.goGames("TMU"), TMGame)
         ' The same map installed in both games: one log key in each game's log.
         Dim sTms As String = WriteMap(Path.Combine(oTms.PathUser, "Tracks", "Challenges", "EasyTM", msId & ".Challenge.Gbx"), "Bay", "bob")
         Dim sTmu As String = WriteMap(Path.Combine(oTmu.PathUser, "Tracks", "Challenges", "EasyTM", msId & ".Challenge.Gbx"), "Bay", "bob")
@@ -377,7 +377,7 @@ Public Class ToolTests2
             oForm.chkRecurs.Checked = True
             oForm.chkMove.Checked = True
             oForm.cmdTri.PerformClick()
-            Assert.Equal(oForm.txtSub.Text, Toto.goPar.Param("MapFilter"))
+            Assert.Equal(oForm.txtSub.Text, AppGlobals.goPar.Param("MapFilter"))
         End Using
         Dim sNew As String = Path.Combine(msDir, "dst", "Bay", "bob", "-60s")
         Assert.True(File.Exists(Path.Combine(sNew, "m1.Challenge.Gbx")) And File.Exists(Path.Combine(sNew, "m1.Replay.Gbx")))
@@ -429,7 +429,7 @@ Public Class ToolTests2
     <Fact>
     Public Sub CheckerGrabsTmuMapDependencyIntoTmu()
         TestProgram.Start("TMU")
-        Dim oTmu As TMGame = CType(Toto.goGames("TMU"), TMGame)
+        Dim oTmu As TMGame = CType(AppGlobals.goGames("TMU"), TMGame)
         Dim sPanel As String = "Skins\Any\Advertisement\" & msId & ".dds"
         Dim sMap As String = WriteMap(Path.Combine(msDir, "u.Challenge.Gbx"), "Bay", "bob", sPanel)
         File.WriteAllText(sMap, File.ReadAllText(sMap).Replace("1.8.0", "2.11.11"))

@@ -99,13 +99,13 @@ Public Class ToolTests3
         moSrv = oSrv
         TestProgram.Start("TMS", "TMU")
         For Each sKey As String In msKeys
-            msSaved(sKey) = Toto.goPar(sKey)
+            msSaved(sKey) = AppGlobals.goPar(sKey)
         Next
-        Toto.goPar("FTPSrv") = "ftp://127.0.0.1:" & oSrv.iFTP
-        Toto.goPar("FTPPath") = "pub"
-        Toto.goPar("FTPUser") = "tester"
-        Toto.goPar("FTPPwd") = "secret"
-        Toto.goPar("HTTPPath") = "http://files.example/pub"
+        AppGlobals.goPar("FTPSrv") = "ftp://127.0.0.1:" & oSrv.iFTP
+        AppGlobals.goPar("FTPPath") = "pub"
+        AppGlobals.goPar("FTPUser") = "tester"
+        AppGlobals.goPar("FTPPwd") = "secret"
+        AppGlobals.goPar("HTTPPath") = "http://files.example/pub"
         SetProxy(oSrv.iWeb)
         Directory.CreateDirectory(msDir)
     End Sub
@@ -116,7 +116,7 @@ Public Class ToolTests3
             oForm.Dispose()
         Next
         For Each sKey As String In msKeys
-            Toto.goPar(sKey) = msSaved(sKey)
+            AppGlobals.goPar(sKey) = msSaved(sKey)
         Next
         WebRequest.DefaultWebProxy = moProxy
         ' The shared stand-in installs keep no file of this test.
@@ -126,9 +126,9 @@ Public Class ToolTests3
     End Sub
 
     Private Sub SetProxy(ByVal iPort As Integer)
-        Toto.goPar("ProxyIP") = "127.0.0.1"
-        Toto.goPar("ProxyPort") = CStr(iPort)
-        Toto.InitProxy()
+        AppGlobals.goPar("ProxyIP") = "127.0.0.1"
+        AppGlobals.goPar("ProxyPort") = CStr(iPort)
+        AppGlobals.InitProxy()
     End Sub
 
     Private Function Shown(Of T As Form)(ByVal oForm As T) As T
@@ -240,11 +240,11 @@ Public Class ToolTests3
         Dim oForm As frmUploader = Shown(New frmUploader())
         oForm.chkAuto.Checked = False
         Drop(oForm.lstRess, NewMap(msDir, "e" & msId & ".Challenge.Gbx"))
-        Toto.goPar("FTPSrv") = "ftp://[bad"
+        AppGlobals.goPar("FTPSrv") = "ftp://[bad"
         Dim oTexts As List(Of String) = moDlg.Answer()
         oForm.cmdUpload.PerformClick()
-        Toto.goPar("FTPSrv") = "ftp://127.0.0.1:" & moSrv.iFTP
-        Toto.goPar("FTPPwd") = "wrong"
+        AppGlobals.goPar("FTPSrv") = "ftp://127.0.0.1:" & moSrv.iFTP
+        AppGlobals.goPar("FTPPwd") = "wrong"
         oForm.cmdUpload.PerformClick()
         Assert.Equal(2, oTexts.Count)
         Assert.Equal("Set the FTP server in the options first.", oTexts(0))
@@ -260,7 +260,7 @@ Public Class ToolTests3
         For Each sProfile As String In sProfiles
             NewFile(Path.Combine(TestProgram.sGames, "TMS", "GameData", "Profiles"), sProfile & ".Profile.Gbx")
         Next
-        Return Shown(New frmSolver(CType(Toto.goGames("TMS"), TMComLib.Game.TMGame)))
+        Return Shown(New frmSolver(CType(AppGlobals.goGames("TMS"), TMComLib.Game.TMGame)))
     End Function
 
     Private Shared Sub Pick(ByVal oForm As frmSolver, ByVal sProfile As String, ByVal sPuzzle As String)
@@ -344,8 +344,8 @@ Public Class ToolTests3
     ' ---------- ManiaCode wizard (job 24) ----------
 
     Private Function NewWizard(ByVal sLogin As String, ByVal ParamArray sFiles() As String) As frmManiaCode
-        Toto.goPar("TMULogin") = sLogin
-        Toto.goPar("TMUCCode") = "CODE1234"
+        AppGlobals.goPar("TMULogin") = sLogin
+        AppGlobals.goPar("TMUCCode") = "CODE1234"
         Dim oForm As frmManiaCode = Shown(New frmManiaCode())
         If sFiles.Length > 0 Then Drop(oForm, sFiles)
         Return oForm
@@ -489,14 +489,14 @@ Public Class ToolTests3
     Public Sub ManiaCodeRegistrationErrorsFallBackToManualRegistration()
         Dim oForm As frmManiaCode = NewWizard("player1")
         Dim sName As String = "mc" & msId, sManual As String = "Register this address by hand on your player page (it is copied to the clipboard):"
-        Toto.RunNadeoScript("saveManiaLink.php?manialink=" & sName & "&login=player2&ccode=CODE5678&ismaniacode=1&url=x&copperscost=1")
+        AppGlobals.RunNadeoScript("saveManiaLink.php?manialink=" & sName & "&login=player2&ccode=CODE5678&ismaniacode=1&url=x&copperscost=1")
         Dim oTexts As List(Of String) = Go(oForm, sName, DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.OK)
         Assert.Equal({"This ManiaCode name belongs to another player.", "The ManiaCode could not be registered.", sManual}, oTexts.Take(3))
         Assert.Equal("http://files.example/pub/" & sName & ".xml", Clipboard.GetText())
         Assert.Contains("ML;" & sName & ";player2;x;1", Saved())
-        Toto.goPar("TMUCCode") = "WRONG"
+        AppGlobals.goPar("TMUCCode") = "WRONG"
         Assert.Equal({"Wrong login or community code.", "The ManiaCode could not be registered.", sManual}, Go(oForm, "b" & sName, DialogResult.OK, DialogResult.OK))
-        Toto.goPar("TMUCCode") = "CODE1234"
+        AppGlobals.goPar("TMUCCode") = "CODE1234"
         AddBenef(oForm, "nobody", 2)
         Assert.Equal({"Unknown beneficiary login.", "The ManiaCode could not be registered.", sManual}, Go(oForm, "c" & sName, DialogResult.OK, DialogResult.OK))
     End Sub

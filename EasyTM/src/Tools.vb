@@ -20,7 +20,7 @@ Public Class Tools
         Dim oDoc As XmlDocument
 
         ' check params
-        If Not Toto.goPar.Param("ModIP") = "1" Or oGame.NameCode = "TMU" Then
+        If Not AppGlobals.goPar.Param("ModIP") = "1" Or oGame.NameCode = "TMU" Then
             oLog.Cancelled("No set ip for TM United")
             Exit Sub
         End If
@@ -78,8 +78,8 @@ Public Class Tools
         Dim oLog As New DRABETRO.Data.Log("Tools", "LogEntry")
         Dim oXML As New DRABETRO.Data.XmlDb("log", "ress")
 
-        oXML.InitWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame) & "\" & sType & ".xml"))
-        oXML.DelOne(sEnv & "_" & Toto.PURLEncode(Path.GetFileName(sTarget)))
+        oXML.InitWrite(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame) & "\" & sType & ".xml"))
+        oXML.DelOne(sEnv & "_" & AppGlobals.PURLEncode(Path.GetFileName(sTarget)))
 
         oLog.Info("Entry for file : {0}", sTarget)
         oXML.BuildNode("type", sType)
@@ -88,13 +88,13 @@ Public Class Tools
         oXML.BuildNode("file", sTarget)
         oXML.BuildNode("url", sSource)
         oXML.BuildNode("date", Date.Now.ToString("yyyy-MM-dd"))
-        oXML.AddOne(sEnv & "_" & Toto.PURLEncode(Path.GetFileName(sTarget)))
+        oXML.AddOne(sEnv & "_" & AppGlobals.PURLEncode(Path.GetFileName(sTarget)))
 
-        If Not Directory.Exists(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame))) Then
-            Directory.CreateDirectory(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame)))
+        If Not Directory.Exists(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame))) Then
+            Directory.CreateDirectory(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame)))
         End If
 
-        oXML.SaveWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame) & "\" & sType & ".xml"))
+        oXML.SaveWrite(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame) & "\" & sType & ".xml"))
         oXML.CloseWrite()
         oLog.Success()
 
@@ -105,19 +105,19 @@ Public Class Tools
 
 		Select case sType
 			Case "AVATAR"
-				sFolder = Toto.goPar.Param("FolderAvatar")
+				sFolder = AppGlobals.goPar.Param("FolderAvatar")
 			Case "CAMP"
-				sFolder = Toto.goPar.Param("FolderCamp")
+				sFolder = AppGlobals.goPar.Param("FolderCamp")
 			Case "REPLAY"
-				sFolder = Toto.goPar.Param("FolderRep")
+				sFolder = AppGlobals.goPar.Param("FolderRep")
 			Case "GHOST"
-				if Toto.goPar.Param("FolderMapGhost") = "1" then
-					sFolder = Toto.goPar.Param("FolderMap")
+				if AppGlobals.goPar.Param("FolderMapGhost") = "1" then
+					sFolder = AppGlobals.goPar.Param("FolderMap")
 				else
-					sFolder = Toto.goPar.Param("FolderRep")
+					sFolder = AppGlobals.goPar.Param("FolderRep")
 				end if
 			Case "MAP", "MAP_IMG", "MAP_VID"
-				sFolder = Toto.goPar.Param("FolderMap")
+				sFolder = AppGlobals.goPar.Param("FolderMap")
 			Case Else
 				sFolder = ""
 		End Select

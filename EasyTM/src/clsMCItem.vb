@@ -34,7 +34,7 @@ Public Class clsMCItem
 
         msURL = ""
 
-        moRess.CheckGames(Toto.goGames)
+        moRess.CheckGames(AppGlobals.goGames)
 
         moRess.Analyse(True, "", "")
 
@@ -91,7 +91,7 @@ Public Class clsMCItem
                 Case eModeLocation.Disque
                     ' Root and encoded name are joined with one slash, so a root ending in "/"
                     ' gives a doubled slash.
-                    Return sURLRoot + "/" + Toto.PURLEncode(Name)
+                    Return sURLRoot + "/" + AppGlobals.PURLEncode(Name)
 
                 Case eModeLocation.URLSimple
                     Return msURL

@@ -16,7 +16,7 @@ Public Class frmAlarm
         moForm = oForm
         msName = sName
 
-        Toto.InitTrad(moTrad, Me, "Lang_Alarm.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Alarm.xml")
         InitForm()
     End Sub
 

@@ -33,9 +33,9 @@ Public Class frmChecker
 
     Private Sub InitForm()
 
-        Toto.InitTrad(moTrad, Me, "Lang_Checker.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Checker.xml")
 
-        Panel1.BackgroundImage = Bitmap.FromFile(Toto.goListImg("BAN_CHECKER"))
+        Panel1.BackgroundImage = Bitmap.FromFile(AppGlobals.goListImg("BAN_CHECKER"))
 
         lstDep.Columns(0).Text = moTrad.Trad("COL_DEP")
         lstDep.Columns(1).Text = moTrad.Trad("COL_INST")

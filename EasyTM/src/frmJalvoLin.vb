@@ -34,29 +34,29 @@ Partial Public Class frmJalvoLin
 
 #Region "Traduction"
     Private Sub Trad()
-        Toto.InitTrad(moTrad, Me, "Lang_JalvoLin.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_JalvoLin.xml")
         ToolTip1.UseFading = True
         Me.ToolTip1.SetToolTip(lnkOriginal, moTrad.Trad("REGISTER"))
         Me.ToolTip1.SetToolTip(lnkSunrise, moTrad.Trad("REGISTER"))
         Me.ToolTip1.SetToolTip(lnkNations, moTrad.Trad("REGISTER"))
 
-        Me.BackgroundImage = Image.FromFile(System.IO.Path.Combine(Toto.goPar.Param("AppPath"), "Ress\JalvoLin.jpg").Replace("\"c, System.IO.Path.DirectorySeparatorChar))
+        Me.BackgroundImage = Image.FromFile(System.IO.Path.Combine(AppGlobals.goPar.Param("AppPath"), "Ress\JalvoLin.jpg").Replace("\"c, System.IO.Path.DirectorySeparatorChar))
         ' A missing edition disables its link, so its empty Tag never reaches lnkHOF.
-        If Toto.goGames("TMO") Is Nothing Then
+        If AppGlobals.goGames("TMO") Is Nothing Then
             lnkOriginal.Enabled = False
         Else
             ' Passes True only when Lang is exactly "Français".
-            lnkOriginal.Tag = CType(Toto.goGames("TMO"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+            lnkOriginal.Tag = CType(AppGlobals.goGames("TMO"), TMComLib.Game.TMGame).TmWebSite(AppGlobals.goPar.Param("Lang") = "Français")
         End If
-        If Toto.goGames("TMS") Is Nothing Then
+        If AppGlobals.goGames("TMS") Is Nothing Then
             lnkSunrise.Enabled = False
         Else
-            lnkSunrise.Tag = CType(Toto.goGames("TMS"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+            lnkSunrise.Tag = CType(AppGlobals.goGames("TMS"), TMComLib.Game.TMGame).TmWebSite(AppGlobals.goPar.Param("Lang") = "Français")
         End If
-        If Toto.goGames("TMN") Is Nothing Then
+        If AppGlobals.goGames("TMN") Is Nothing Then
             lnkNations.Enabled = False
         Else
-            lnkNations.Tag = CType(Toto.goGames("TMN"), TMComLib.Game.TMGame).TmWebSite(Toto.goPar.Param("Lang") = "Français")
+            lnkNations.Tag = CType(AppGlobals.goGames("TMN"), TMComLib.Game.TMGame).TmWebSite(AppGlobals.goPar.Param("Lang") = "Français")
         End If
 
     End Sub

@@ -18,9 +18,9 @@ Public Class frmMapFilter
 #Region "PreInit"
 
     Private Sub InitForm()
-        Toto.InitTrad(moTrad, Me, "Lang_Filter.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Filter.xml")
 
-        Panel1.BackgroundImage = Image.FromFile(Toto.goListImg.Item("BAN_FILTER"))
+        Panel1.BackgroundImage = Image.FromFile(AppGlobals.goListImg.Item("BAN_FILTER"))
 
         ' These IDs must match the placeholders replaced in CalulatePath.
         cboItem.Items.Add(New clsGenItem("{AUTHOR}", moTrad.Trad("CBO_AUTH")))
@@ -35,7 +35,7 @@ Public Class frmMapFilter
         cboItem.Items.Add(New clsGenItem("{DAY}", moTrad.Trad("CBO_DAY")))
         cboItem.Items.Add(New clsGenItem("{MONTH}", moTrad.Trad("CBO_MONTH")))
 
-        txtSub.Text = Toto.goPar.Param("MapFilter")
+        txtSub.Text = AppGlobals.goPar.Param("MapFilter")
 
         ' Fills both paths for the initially selected game. Any error, such as no game being
         ' selected, leaves the boxes unchanged.
@@ -48,7 +48,7 @@ Public Class frmMapFilter
         Dim sPath As String
 
         Try
-            sPath = Path.Combine("Tracks\Challenges", Toto.goPar.Param("FolderMap"))
+            sPath = Path.Combine("Tracks\Challenges", AppGlobals.goPar.Param("FolderMap"))
             txtSource.Text = Path.Combine(ctrlGame.Selected.PathUser, sPath)
             txtDest.Text = Path.Combine(ctrlGame.Selected.PathUser, "Tracks\Challenges")
 
@@ -115,8 +115,8 @@ Public Class frmMapFilter
         End Try
 
         ' The pattern is saved even when some files failed.
-        Toto.goPar.Param("MapFilter") = txtSub.Text
-        Toto.goPar.SaveParams()
+        AppGlobals.goPar.Param("MapFilter") = txtSub.Text
+        AppGlobals.goPar.SaveParams()
 
         Me.Cursor = Cursors.Default
         ' The counts cover every related file, not just tracks. Any failure switches the icon to a
@@ -225,7 +225,7 @@ Public Class frmMapFilter
         If sFile.ToLower Like "*.bik" Then sType = "MAP_VID"
 
         oDb = New XmlDb("log", "ress")
-        oDb.InitWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
+        oDb.InitWrite(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
 
         For Each oNode In oDb.ReadAll("")
             ' Only the first entry with the old path is rewritten. It keeps its id and other
@@ -245,8 +245,8 @@ Public Class frmMapFilter
         Next
 
         ' The game's log folder is missing until something is installed for it.
-        Directory.CreateDirectory(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode))
-        oDb.SaveWrite(Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
+        Directory.CreateDirectory(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode))
+        oDb.SaveWrite(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & ctrlGame.Selected.NameCode & "\" & sType & ".xml"))
         oDb.CloseWrite()
 
     End Sub

@@ -293,7 +293,7 @@ Public Class frmMenu
         Dim oGame As TMGame
         Dim bActive As Boolean
 
-        Toto.InitGames()
+        AppGlobals.InitGames()
 
         oGame = goGames("TMU")
         'Test compatibility Legacy United

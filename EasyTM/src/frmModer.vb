@@ -23,7 +23,7 @@ Public Class frmModer
     Private Sub InitForm()
         ctrlGame.HideGame("TMU")
 
-        Toto.InitTrad(moTrad, Me, "Lang_Moder.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Moder.xml")
 
         Panel1.BackgroundImage = Image.FromFile(CStr(goListImg("BAN_MODER")))
 

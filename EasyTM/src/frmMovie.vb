@@ -20,7 +20,7 @@ Partial Public Class frmMovie
         Call InitForm()
     End Sub
     Private Sub Trad()
-        Toto.InitTrad(moTrad, Me, "Lang_Movie.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Movie.xml")
     End Sub
     Private Sub InitForm()
         Panel1.BackgroundImage = Image.FromFile(goListImg.Item("BAN_MOVIE"))

@@ -36,7 +36,7 @@ Public Class frmSaver
         '>-------------- BOF Chargement de la langue
 
         ' Initialisation des traductions
-        Toto.InitTrad(moTrad, Me, "Lang_Saver.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Saver.xml")
 
         '>-------------- BOF Chargement de la bannière
 

@@ -33,7 +33,7 @@ Public Class frmShooter
         msReplay = IO.Path.Combine(msDirGame, "GameData\Tracks\Replays\EasyTM.Replay.Gbx")
 
         'Gestion des traductions
-        Toto.InitTrad(moTrad, Me, "Lang_Shooter.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Shooter.xml")
 
         InitForm()
     End Sub

@@ -49,7 +49,7 @@ Public Class frmSolver
         msProfileDir = System.IO.Path.Combine(SUGame.PathUser, "Profiles")
 
         'Init
-        Toto.InitTrad(moTrad, Me, "Lang_Solver.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Solver.xml")
 
         'init the rest
         InitForm()
@@ -58,7 +58,7 @@ Public Class frmSolver
 
     Private Sub InitForm()
         'Init Form
-        Panel1.BackgroundImage = System.Drawing.Image.FromFile(CStr(Toto.goListImg.Item("BAN_SOLVER")))
+        Panel1.BackgroundImage = System.Drawing.Image.FromFile(CStr(AppGlobals.goListImg.Item("BAN_SOLVER")))
 
         'init profiles
         Dim sProfile As String

@@ -18,8 +18,8 @@ Public Class frmUninstall
 
     Public Sub Trad()
         ' This must run before any moTrad.Trad call below and in lstRess_Sel.
-        Toto.InitTrad(moTrad, Me, "Lang_Uninstall.xml")
-        Panel1.BackgroundImage = Image.FromFile(Toto.goListImg("BAN_UNINSTALL"))
+        AppGlobals.InitTrad(moTrad, Me, "Lang_Uninstall.xml")
+        Panel1.BackgroundImage = Image.FromFile(AppGlobals.goListImg("BAN_UNINSTALL"))
 
         mnuRessUninst.Text = moTrad.Trad("MNU_RESS_UNINST")
         mnuRessUpdate.Text = moTrad.Trad("MNU_RESS_UPDATE")
@@ -61,7 +61,7 @@ Public Class frmUninstall
         ' The font is set only after the node is added, because TreeView is Nothing until then and
         ' its font is needed here.
         objNode.NodeFont = New Font(objNode.TreeView.Font.Name, objNode.TreeView.Font.Size, FontStyle.Underline)
-        objNode.Text = Toto.goTrad.Trad("CATEG_" & sCateg)
+        objNode.Text = AppGlobals.goTrad.Trad("CATEG_" & sCateg)
 
         Return objNode
     End Function
@@ -77,7 +77,7 @@ Public Class frmUninstall
         oNodes.Add(objNode)
 
         objNode.Tag = oType.Type
-        objNode.Text = Toto.goTrad.Trad("TYPE_" & oType.Type)
+        objNode.Text = AppGlobals.goTrad.Trad("TYPE_" & oType.Type)
     End Sub
 
     Private Sub SetTypes(ByRef oeGame As Game.TMGame) Handles ctrlGame.eChangeGame
@@ -166,9 +166,9 @@ Public Class frmUninstall
 
             lstRess.Items.Clear()
             ' Parcours 1 : ressource résidente
-            For Each xElem In oDb.ReadAll(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
+            For Each xElem In oDb.ReadAll(IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
                 lstSub = lstRess.Items.Add(xElem.SelectSingleNode("type").InnerText)
-                lstSub.SubItems.Add(Toto.goTrad.Trad("ENV_" & xElem.SelectSingleNode("env").InnerText))
+                lstSub.SubItems.Add(AppGlobals.goTrad.Trad("ENV_" & xElem.SelectSingleNode("env").InnerText))
                 lstSub.SubItems.Add(Types.clsTools.NadeoDecode(xElem.SelectSingleNode("name").InnerText))
                 lstSub.SubItems.Add(xElem.SelectSingleNode("date").InnerText)
                 Try
@@ -286,7 +286,7 @@ Public Class frmUninstall
         Dim oDb As New XmlDb("log", "ress")
         Dim lstSub As ListViewItem
 
-        oDb.InitWrite(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
+        oDb.InitWrite(IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
         ' A file that cannot be deleted keeps its log entry and row. A failing ".loc" delete is
         ' ignored.
         For Each lstSub In lstRess.SelectedItems
@@ -303,19 +303,19 @@ Public Class frmUninstall
             lstRess.Items.Remove(lstSub)
         Next
         ' The log is saved and closed only once, after all selected entries are handled.
-        oDb.SaveWrite(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
+        oDb.SaveWrite(IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
         oDb.CloseWrite()
     End Sub
 
     Private Sub PUpdate()
         ' Ressources : mise à jour
-        Dim sDir As String = IO.Path.Combine(Toto.goPar.Param("DataPath"), "TMUP")
+        Dim sDir As String = IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "TMUP")
         Dim lstSub As ListViewItem
 
         For Each lstSub In lstRess.SelectedItems
             ' Each selected source is written out first, then the client is started once for all
             ' of them.
-            Toto.PWriteURLtoFile(lstSub.SubItems(6).Text)
+            AppGlobals.PWriteURLtoFile(lstSub.SubItems(6).Text)
         Next
 
         Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "TMUPClient.exe"))
@@ -328,7 +328,7 @@ Public Class frmUninstall
         Dim oDb As New XmlDb("log", "ress")
         Dim lstSub As ListViewItem
 
-        oDb.InitWrite(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
+        oDb.InitWrite(IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
         For Each lstSub In lstRess.SelectedItems
             ' Only entries whose file no longer exists are removed. Present files keep their row.
             If Not IO.File.Exists(lstSub.SubItems(5).Text) Then
@@ -336,7 +336,7 @@ Public Class frmUninstall
                 lstRess.Items.Remove(lstSub)
             End If
         Next
-        oDb.SaveWrite(IO.Path.Combine(Toto.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
+        oDb.SaveWrite(IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & oGame.NameCode & "\" & oFileType.Type & ".xml"))
         oDb.CloseWrite()
     End Sub
 

@@ -34,32 +34,32 @@ Public Class usrGameSelector
     Private Sub InitCtrl()
 
 
-        With CType(Toto.goGames.Item("TMU"), TMComLib.Game.TMGame)
+        With CType(AppGlobals.goGames.Item("TMU"), TMComLib.Game.TMGame)
             If .Present Then
-                Me.cboGames.Items.Add(CType(Toto.goGames.Item("TMU"), TMComLib.Game.TMGame))
+                Me.cboGames.Items.Add(CType(AppGlobals.goGames.Item("TMU"), TMComLib.Game.TMGame))
             End If
         End With
-        With CType(Toto.goGames.Item("TMN"), TMComLib.Game.TMGame)
+        With CType(AppGlobals.goGames.Item("TMN"), TMComLib.Game.TMGame)
             If .Present Then
-                Me.cboGames.Items.Add(CType(Toto.goGames.Item("TMN"), TMComLib.Game.TMGame))
+                Me.cboGames.Items.Add(CType(AppGlobals.goGames.Item("TMN"), TMComLib.Game.TMGame))
             End If
         End With
-        With CType(Toto.goGames.Item("TMS"), TMComLib.Game.TMGame)
+        With CType(AppGlobals.goGames.Item("TMS"), TMComLib.Game.TMGame)
             If .Present Then
-                Me.cboGames.Items.Add(CType(Toto.goGames.Item("TMS"), TMComLib.Game.TMGame))
+                Me.cboGames.Items.Add(CType(AppGlobals.goGames.Item("TMS"), TMComLib.Game.TMGame))
             End If
         End With
-        With CType(Toto.goGames.Item("TMO"), TMComLib.Game.TMGame)
+        With CType(AppGlobals.goGames.Item("TMO"), TMComLib.Game.TMGame)
             If .Present Then
-                Me.cboGames.Items.Add(CType(Toto.goGames.Item("TMO"), TMComLib.Game.TMGame))
+                Me.cboGames.Items.Add(CType(AppGlobals.goGames.Item("TMO"), TMComLib.Game.TMGame))
             End If
         End With
 
 
-        If Toto.goPar.Param("DispMode") = "1" Then 'Challenger
+        If AppGlobals.goPar.Param("DispMode") = "1" Then 'Challenger
             HideGame("TMU")
         End If
-        If Toto.goPar.Param("DispMode") = "2" Then 'others
+        If AppGlobals.goPar.Param("DispMode") = "2" Then 'others
             HideGame("TMO")
             HideGame("TMS")
             HideGame("TMN")
@@ -71,7 +71,7 @@ Public Class usrGameSelector
 
     Public Sub HideGame(ByVal sGameCode As String)
         Try            
-            cboGames.Items.Remove(Toto.goGames.Item(sGameCode))
+            cboGames.Items.Remove(AppGlobals.goGames.Item(sGameCode))
         Catch ex As Exception
 
         End Try

@@ -3,7 +3,7 @@ Public Class usrMCItem
     Private moTrad As DRABETRO.Data.Traductor
 
     Public Sub Init()
-        Toto.InitTrad(moTrad, Me, "Lang_ManiaWiz.xml")
+        AppGlobals.InitTrad(moTrad, Me, "Lang_ManiaWiz.xml")
         lblFile.Text = ""
     End Sub
 

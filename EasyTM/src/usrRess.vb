@@ -105,7 +105,7 @@ Public Class usrRess
     Public Function DisplayFile(ByVal sFile As String, Optional ByVal sFileType As String = "", Optional ByVal oUpdateItem As ListViewItem = Nothing) As ListViewItem
         Dim oRess As New clsRessource(sFile, Me.msZipPath), oItem As ListViewItem, e As Exception, sShortTypes As String, sShortEnvs As String
         If DisplayCheck(oRess) Then
-            Call oRess.CheckGames(Toto.goGames)
+            Call oRess.CheckGames(AppGlobals.goGames)
             If Not oRess.Analyse(True, sFileType) Then
                 MsgBox(moTrad.Trad("ERR_ANALYSE", Path.GetFileName(sFile)), MsgBoxStyle.Critical)
                 Return Nothing
@@ -125,14 +125,14 @@ Public Class usrRess
             ' The code lists may be empty; the swallowed error leaves the column blank.
             Try
                 If oRess.FoundType Then
-                    oItem.SubItems(2).Text = Toto.goTrad.Trad("TYPE_" & oRess.TypeShortList(0))
+                    oItem.SubItems(2).Text = AppGlobals.goTrad.Trad("TYPE_" & oRess.TypeShortList(0))
                 End If
             Catch e
             End Try
             oItem.SubItems(3).Text = ""
             Try
                 If oRess.FoundEnv Then
-                    oItem.SubItems(3).Text = Toto.goTrad.Trad("ENV_" & oRess.EnvShortList(0))
+                    oItem.SubItems(3).Text = AppGlobals.goTrad.Trad("ENV_" & oRess.EnvShortList(0))
                 End If
             Catch e
             End Try
@@ -272,7 +272,7 @@ Public Class usrRess
                     ' Narrowing column 6 to one code is what lets PInstall accept the row; no
                     ' re-analysis is done.
                     oItem.SubItems(6).Text = sShortEnv
-                    oItem.SubItems(3).Text = Toto.goTrad.Trad("ENV_" & sShortEnv)
+                    oItem.SubItems(3).Text = AppGlobals.goTrad.Trad("ENV_" & sShortEnv)
                     RaiseEvent AddedItem(oItem)
                 End If
             Next
@@ -404,7 +404,7 @@ Public Class usrRess
         oItem = Me.DisplayFile(sFile, sType)
         If sEnv <> "" AndAlso oItem IsNot Nothing Then
             oItem.SubItems(6).Text = sEnv
-            oItem.SubItems(3).Text = Toto.goTrad.Trad("ENV_" & sEnv)
+            oItem.SubItems(3).Text = AppGlobals.goTrad.Trad("ENV_" & sEnv)
         End If
         If Not oItem Is Nothing Then
             RaiseEvent AddedItem(oItem)
@@ -519,7 +519,7 @@ Public Class usrRess
     ''' checks for them.
     ''' </summary>
     Private Sub UnzipPackage(ByVal sPack As String)
-        msZipPath = System.IO.Path.Combine(Toto.goPar.Param("DataPath"), "Temp\Zip")
+        msZipPath = System.IO.Path.Combine(AppGlobals.goPar.Param("DataPath"), "Temp\Zip")
 
         Me.Parent.Cursor = Cursors.WaitCursor
         Try

@@ -14,7 +14,7 @@ Friend Class clsListener
         bStop = False
         bNext = False
         mbAutoEnd = bAutoEnd
-        sTMUPPath = Path.Combine(Toto.goPar.Param("DataPath"), "TMUP")
+        sTMUPPath = Path.Combine(AppGlobals.goPar.Param("DataPath"), "TMUP")
         oDisplay = oDisp
         oDisplay.InitDisplay()
         NewLink()
@@ -51,7 +51,7 @@ Friend Class clsListener
         Select Case hLink.Analyse
             Case ErrorCode.NoError
                 oDisplay.SetQueueSize(Directory.GetFiles(sTMUPPath).Length)
-                Thread.Sleep(CType(Toto.goPar.Param("Fast"), Integer))
+                Thread.Sleep(CType(AppGlobals.goPar.Param("Fast"), Integer))
             Case ErrorCode.NoGame
                 oDisplay.SetError("MSG_NOGAME")
                 NextInQueue(True)
@@ -62,20 +62,20 @@ Friend Class clsListener
         If (bNext) Or (bStop) Then
         Else
             oDisplay.SetStatus(DLStatus.Connecting)
-            Thread.Sleep(CType(Toto.goPar.Param("Fast"), Integer))
+            Thread.Sleep(CType(AppGlobals.goPar.Param("Fast"), Integer))
             If (Not hLink.Download()) Then
                 oDisplay.SetError("MSG_NODL")
                 NextInQueue(True)
                 hLink.Clear()
             Else
                 oDisplay.SetQueueSize(Directory.GetFiles(sTMUPPath).Length)
-                Thread.Sleep(CType(Toto.goPar.Param("Fast"), Integer))
+                Thread.Sleep(CType(AppGlobals.goPar.Param("Fast"), Integer))
                 If (Not bStop) And (Not bNext) Then
                     oDisplay.SetStatus(DLStatus.Installing)
                     If (hLink.Install()) Then
                         hLink.Log()
                         oDisplay.SetQueueSize(Directory.GetFiles(sTMUPPath).Length)
-                        Thread.Sleep(CType(Toto.goPar.Param("Fast"), Integer))
+                        Thread.Sleep(CType(AppGlobals.goPar.Param("Fast"), Integer))
                     Else
                         oDisplay.SetStatus(DLStatus.Cancel)
                         oDisplay.SetError("MSG_NOINST")
@@ -87,7 +87,7 @@ Friend Class clsListener
                 If (bNext) Or (bStop) Then
                 Else
                     oDisplay.SetStatus(DLStatus.Idle)
-                    Thread.Sleep(CType(Toto.goPar.Param("Fast"), Integer) * 2)
+                    Thread.Sleep(CType(AppGlobals.goPar.Param("Fast"), Integer) * 2)
                 End If
             End If
         End If

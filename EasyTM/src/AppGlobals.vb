@@ -9,7 +9,7 @@ Imports System.Xml
 ''' Shared startup state (goPar, goTrad, goListImg) and the init steps that fill it, so every form
 ''' reads the same settings.
 ''' </summary>
-Public Module Toto
+Public Module AppGlobals
 
 #Region "Initialisations"
     Public Const csFormatDate As String = "yyyy-MM-dd"
