@@ -87,7 +87,7 @@ Public Class Tools
         oXML.BuildNode("name", Path.GetFileName(sTarget))
         oXML.BuildNode("file", sTarget)
         oXML.BuildNode("url", sSource)
-        oXML.BuildNode("date", Date.Now.ToString("yyyy-MM-dd"))
+        oXML.BuildNode("date", Date.Now.ToString(AppGlobals.csFormatDate))
         oXML.AddOne(sEnv & "_" & AppGlobals.PURLEncode(Path.GetFileName(sTarget)))
 
         If Not Directory.Exists(Path.Combine(AppGlobals.goPar.Param("DataPath"), "Log\" & TMComLib.TMUP.Tools.GetGameFromEnv(sEnv, iForceGame))) Then
