@@ -69,12 +69,12 @@ Partial Public Class frmJalvoLin
     End Sub
 
     Private Sub lnkHOF(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkOriginal.LinkClicked, lnkNations.LinkClicked, lnkSunrise.LinkClicked
-        Dim ly As Exception
+        Dim ex As Exception
         Try
             ' The Tag holds the edition's site address; "#HOF" jumps to its hall-of-fame section.
             ' Any launch failure shows the translated error instead of crashing.
             Process.Start(CType(sender, System.Windows.Forms.LinkLabel).Tag & "#HOF")
-        Catch ly
+        Catch ex
             MsgBox(moTrad.Trad("ERR_NOWEB"), MsgBoxStyle.Critical)
         End Try
 
