@@ -3,14 +3,11 @@ Option Explicit On
 Imports System.Xml
 Imports System.IO
 Imports System.Collections.ObjectModel
-Imports TMComLib.File
 
 Imports TMComLib
 Imports TMComLib.Game
 Imports TMComLib.Types
 Imports DRABETRO.Data
-Imports DRABETRO.Web
-Imports DRABETRO.Web.Config
 
 Public Class frmManiaCode
 
